@@ -1,0 +1,47 @@
+Imports System.Windows.Forms
+
+Public Class Frm_Message
+    Private Shared d As New Form
+    Private Shared WithEvents Timer1 As New System.Windows.Forms.Timer
+    Private Shared MsgLabel As New System.Windows.Forms.Label
+    Shared Sub New()
+
+        d.MinimizeBox = False
+        d.MaximizeBox = False
+        d.Size = New System.Drawing.Point(300, 100)
+        d.StartPosition = FormStartPosition.CenterScreen
+        d.AutoSize = True
+
+        MsgLabel.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        MsgLabel.Font = New System.Drawing.Font(MsgLabel.Font.FontFamily, 12)
+        MsgLabel.Location = New System.Drawing.Point(0, 20)
+        MsgLabel.Height = 20
+        MsgLabel.Width = d.Width
+        d.Controls.Add(MsgLabel)
+    End Sub
+    Public Shared Sub MyMessageBox(ByVal Msg As String, Optional ByVal Title As String = "", Optional ByVal Sec As Integer = 0)
+        d.BringToFront()
+        ' Stop any earlier countdown first, so a previous message's timer cannot close this new
+        ' message early; setting Enabled again restarts the full interval.
+        Frm_Message.Timer1.Enabled = False
+        d.Text = Title
+        MsgLabel.Text = Msg
+        d.Show()
+        ' Zero or negative Sec leaves the popup open until MyMessageBox_Close.
+        If Sec > 0 Then
+            ' Seconds to milliseconds, e.g. 5 becomes 5000.
+            Frm_Message.Timer1.Interval = Sec * 1000
+            Frm_Message.Timer1.Enabled = True
+        End If
+
+    End Sub
+
+    Private Shared Sub Timer1_Tick1(sender As Object, e As EventArgs) Handles Timer1.Tick
+        MyMessageBox_Close()
+    End Sub
+    Public Shared Sub MyMessageBox_Close()
+        Frm_Message.Timer1.Enabled = False
+        ' Hide instead of closing, so the one shared form can be shown again.
+        d.Visible = False
+    End Sub
+End Class
