@@ -32,6 +32,27 @@ Public Class Programs
         Return Process.Start(info)
     End Function
 
+    ''' <summary>
+    ''' Waits until the condition holds (one that throws, on a file still being written, does not);
+    ''' False when it still fails after the seconds given.
+    ''' </summary>
+    Public Shared Function WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 30) As Boolean
+        Dim deadline As Date = Now.AddSeconds(seconds)
+        Do Until Holds(condition)
+            If Now > deadline Then Return False
+            Thread.Sleep(250)
+        Loop
+        Return True
+    End Function
+
+    Private Shared Function Holds(ByVal condition As Func(Of Boolean)) As Boolean
+        Try
+            Return condition()
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
     ''' <summary>Starts a program and answers each dialog it shows with Return until it ends.</summary>
     Public Shared Function RunAnswering(ByVal exe As String, ByVal arguments As String, ByVal workFolder As String, ByVal home As String, Optional ByVal seconds As Integer = 60) As Process
         Dim p As Process = Start(exe, arguments, workFolder, home)

@@ -209,8 +209,8 @@ Public Class Form1
             writedbfargs(0) = smsMsg1.mobileNo
             writedbfargs(1) = smsMsg1.recipient
             writedbfargs(2) = smsMsg1.smsMsg
-            writedbfargs(3) = zeroPaddedDate()
-            writedbfargs(4) = zeropaddedTime()
+            writedbfargs(3) = functions.zeroPaddedDate()
+            writedbfargs(4) = functions.zeropaddedTime()
             ' Requires retMsg to contain vbCrLf at index 1 or later. It keeps the text before the
             ' break minus its last character, so "OK!" & vbCrLf gives "OK".
             writedbfargs(5) = retMsg.Substring(0, willBeWrittenToDB - 1)
