@@ -75,8 +75,27 @@ Public Class Programs
         If XDoTool("search --onlyvisible --name .").Trim <> "" AndAlso Not p.HasExited Then XDoTool("key " & key)
     End Sub
 
+    ''' <summary>
+    ''' Answers, from another thread, the next dialog whose title matches: types the text, if any,
+    ''' then presses Return. For dialogs a test's own call shows and waits on.
+    ''' </summary>
+    Public Shared Function AnswerDialog(ByVal title As String, Optional ByVal text As String = "") As Threading.Tasks.Task
+        Return Threading.Tasks.Task.Run(
+            Sub()
+                WaitFor(Function() WindowTitles.Contains(title))
+                Thread.Sleep(300)
+                If text <> "" Then XDoTool("type --delay 30 """ & text & """")
+                XDoTool("key Return")
+            End Sub)
+    End Function
+
+    ''' <summary>The titles of the windows shown on the display.</summary>
+    Public Shared Function WindowTitles() As List(Of String)
+        Return XDoTool("search --onlyvisible --name .").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(w) XDoTool("getwindowname " & w).Trim).ToList
+    End Function
+
     Public Shared Function XDoTool(ByVal arguments As String) As String
-        Dim info As New ProcessStartInfo("xdotool", arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
+        Dim info As New ProcessStartInfo("xdotool", arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True, .StandardOutputEncoding = Encoding.UTF8}
         Using p As Process = Process.Start(info)
             Dim output As String = p.StandardOutput.ReadToEnd()
             p.WaitForExit()

@@ -612,7 +612,7 @@ Public Class form1
         End If
     End Sub
 
-    Private Sub LinkLabel1_LinkClicked_1(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub LinkLabel1_LinkClicked_1(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
         Me.CancelRestart = True
         Panel8.Visible = False
         ' This suppresses the restart for the rest of the current minute. At second 20 the
@@ -637,7 +637,7 @@ Public Class form1
 
     End Sub
 
-    Private Sub txtCom_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtCom_TextChanged(sender As Object, e As EventArgs) Handles txtCom.TextChanged
         If txtCom.Text = "" Then
             Me.Label14.Visible = True
         Else

@@ -1,0 +1,3 @@
+''' <summary>The popup that shows the card number of the latest swipe.</summary>
+Public Class Form2
+End Class
