@@ -401,7 +401,7 @@ Partial Public Class Frm_InsertUserToIFace302
         If IsConnected = False Then MsgBox("未連接", MsgBoxStyle.OkOnly) : Exit Sub
         If MsgBox("您確定要清除卡號碼 ？？？", MsgBoxStyle.YesNo) <> MsgBoxResult.Yes Then Exit Sub
 
-        txtIndvCardnumber.Clear()
+        txtIndvCardnumber.Text = "0"
         Me.BtnIndvInsert_Click(sender, e)
     End Sub
 

@@ -948,7 +948,7 @@ Partial Class Frm_InsertUserToIFace302
         Me.DGVEmpRight.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle7
         Me.DGVEmpRight.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DGVEmpRight.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.DataGridViewCheckBoxColumn2, Me.DataGridViewTextBoxColumn1, Me.DataGridViewTextBoxColumn6, Me.DataGridViewTextBoxColumn7, Me.DataGridViewTextBoxColumn9})
-        Me.DGVEmpRight.DataBindings.Add(New System.Windows.Forms.Binding("Text", My.MySettings.Default, "PubDataPath", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
+        Me.TxtPubDataPath.DataBindings.Add(New System.Windows.Forms.Binding("Text", My.MySettings.Default, "PubDataPath", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
         Me.DGVEmpRight.DataSource = Me.BSEmpRight
         DataGridViewCellStyle8.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle8.BackColor = System.Drawing.SystemColors.Window
@@ -964,7 +964,7 @@ Partial Class Frm_InsertUserToIFace302
         Me.DGVEmpRight.RowTemplate.Height = 24
         Me.DGVEmpRight.Size = New System.Drawing.Size(455, 364)
         Me.DGVEmpRight.TabIndex = 0
-        Me.DGVEmpRight.Text = My.MySettings.Default.PubDataPath
+        Me.TxtPubDataPath.Text = My.MySettings.Default.PubDataPath
         '
         'DataGridViewCheckBoxColumn2
         '
@@ -1501,7 +1501,6 @@ Partial Class Frm_InsertUserToIFace302
         Me.BSStudentCmp.DataMember = "Student"
         Me.BSStudentCmp.DataSource = Me.DataSet1
         Me.BSStudentCmp.Filter = ""
-        Me.BSStudentCmp.Sort = "Flags"
         '
         'DataGridView2
         '
@@ -1588,7 +1587,6 @@ Partial Class Frm_InsertUserToIFace302
         Me.BSEmpCmp.DataMember = "Employee"
         Me.BSEmpCmp.DataSource = Me.DataSet1
         Me.BSEmpCmp.Filter = ""
-        Me.BSEmpCmp.Sort = "Flags"
         '
         'BtnEmpManipulateCardNo
         '

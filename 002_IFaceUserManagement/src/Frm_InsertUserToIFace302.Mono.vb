@@ -1,0 +1,29 @@
+Partial Public Class Frm_InsertUserToIFace302
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Mono's BindingSource forgets its DataMember when a DataSource is set after it, the order in
+    ''' which InitializeComponent sets them; each DataMember is kept here and set again.
+    ''' </summary>
+    Private ReadOnly DataMembers As New Dictionary(Of BindingSource, String)
+
+    Private Sub BindingSource_DataMemberChanged(ByVal sender As Object, ByVal e As EventArgs) Handles BSStudentLeft.DataMemberChanged, BSStudentRight.DataMemberChanged, BsEmpLeft.DataMemberChanged, BSEmpRight.DataMemberChanged, BSStudentCmp.DataMemberChanged, BSEmpCmp.DataMemberChanged
+        Dim source As BindingSource = CType(sender, BindingSource)
+        If source.DataMember <> "" Then DataMembers(source) = source.DataMember
+    End Sub
+
+    Private Sub BindingSource_DataSourceChanged(ByVal sender As Object, ByVal e As EventArgs) Handles BSStudentLeft.DataSourceChanged, BSStudentRight.DataSourceChanged, BsEmpLeft.DataSourceChanged, BSEmpRight.DataSourceChanged, BSStudentCmp.DataSourceChanged, BSEmpCmp.DataSourceChanged
+        Dim source As BindingSource = CType(sender, BindingSource)
+        If source.DataMember = "" AndAlso DataMembers.ContainsKey(source) Then source.DataMember = DataMembers(source)
+    End Sub
+
+    ''' <summary>
+    ''' Mono's BindingSource can't sort before the DataSet's tables are in place, so the sort of the
+    ''' comparison lists moved here from InitializeComponent.
+    ''' </summary>
+    Protected Overrides Sub OnLoad(ByVal e As EventArgs)
+        BSStudentCmp.Sort = "Flags"
+        BSEmpCmp.Sort = "Flags"
+        MyBase.OnLoad(e)
+    End Sub
+End Class
