@@ -89,6 +89,19 @@ Public Class Programs
             End Sub)
     End Function
 
+    ''' <summary>Answers the next dialogs with this title, one after another, with Return.</summary>
+    Public Shared Function AnswerDialogs(ByVal title As String, ByVal count As Integer) As Threading.Tasks.Task
+        Return Threading.Tasks.Task.Run(
+            Sub()
+                For i As Integer = 1 To count
+                    If Not WaitFor(Function() WindowTitles.Contains(title)) Then Throw New TimeoutException("no dialog " & title)
+                    Thread.Sleep(300)
+                    XDoTool("key Return")
+                    WaitFor(Function() Not WindowTitles.Contains(title), 10)
+                Next
+            End Sub)
+    End Function
+
     ''' <summary>The titles of the windows shown on the display.</summary>
     Public Shared Function WindowTitles() As List(Of String)
         Return XDoTool("search --onlyvisible --name .").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(w) XDoTool("getwindowname " & w).Trim).ToList
