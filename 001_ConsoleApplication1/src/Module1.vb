@@ -2,8 +2,8 @@ Module Module1
     Private WithEvents client As simpleTcpClient
 
     ''' <summary>
-    ''' ConsoleApplication1 server port: each line typed is sent to the server, and what it sends
-    ''' back is printed, until the input ends.
+    ''' ConsoleApplication1 &lt;server&gt; &lt;port&gt;: each line typed is sent to the server, and what it
+    ''' sends back is printed, until the input ends.
     ''' </summary>
     Sub Main(ByVal args() As String)
         client = New simpleTcpClient(args(0), CInt(args(1)))

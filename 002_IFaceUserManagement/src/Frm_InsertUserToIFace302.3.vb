@@ -401,6 +401,7 @@ Partial Public Class Frm_InsertUserToIFace302
         If IsConnected = False Then MsgBox("未連接", MsgBoxStyle.OkOnly) : Exit Sub
         If MsgBox("您確定要清除卡號碼 ？？？", MsgBoxStyle.YesNo) <> MsgBoxResult.Yes Then Exit Sub
 
+        ' The terminal takes card number 0 as no card; an empty box would fail the insert's number check.
         txtIndvCardnumber.Text = "0"
         Me.BtnIndvInsert_Click(sender, e)
     End Sub
