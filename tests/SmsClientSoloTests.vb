@@ -29,9 +29,13 @@ Public Class SmsClientSoloTests
         Return Directory.GetFiles(folder, "user.config", SearchOption.AllDirectories).FirstOrDefault
     End Function
 
+    Private Function SettingsSaved() As Boolean
+        Return SettingsFile() IsNot Nothing AndAlso File.ReadAllText(SettingsFile).Contains("</configuration>")
+    End Function
+
     ''' <summary>The saved settings, with AccessDBRoot pointed at the test's folder.</summary>
     Private Sub SaveSettingsWithDatabaseRoot()
-        RunUntil("CHANGEIP 1", Function() SettingsFile() IsNot Nothing)
+        RunUntil("CHANGEIP 1", AddressOf SettingsSaved)
         File.WriteAllText(SettingsFile, File.ReadAllText(SettingsFile).Replace("<value>C:</value>", "<value>" & _root & "</value>"))
     End Sub
 
@@ -43,7 +47,7 @@ Public Class SmsClientSoloTests
 
     <Fact>
     Public Sub ChangeIpOneSavesTheAddressPair()
-        RunUntil("CHANGEIP 1", Function() SettingsFile() IsNot Nothing)
+        RunUntil("CHANGEIP 1", AddressOf SettingsSaved)
         Dim settings As String = File.ReadAllText(SettingsFile)
         Assert.Matches("name=""WebAddress""[^/]*<value>sms-gateway.example</value>", settings)
         Assert.Matches("name=""pingAddress""[^/]*<value>sms-gateway.example</value>", settings)
