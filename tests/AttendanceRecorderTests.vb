@@ -26,7 +26,7 @@ Public Class AttendanceRecorderTests
     <Fact>
     Public Sub TheRightPasswordCloses()
         Start("PRL578")
-        Dim answer = Programs.AnswerDialog("關閉感應程式確認", "1234")
+        Dim answer = Programs.AnswerDialogs("關閉感應程式確認", 1, "1234")
         Recorder.Close()
         answer.Wait()
         Assert.True(Recorder.IsDisposed)
@@ -35,7 +35,7 @@ Public Class AttendanceRecorderTests
     <Fact>
     Public Sub AWrongPasswordKeepsTheProgramRunning()
         Start("PRL578")
-        Dim answer = Programs.AnswerDialog("關閉感應程式確認", "9999")
+        Dim answer = Programs.AnswerDialogs("關閉感應程式確認", 1, "9999")
         Recorder.Close()
         answer.Wait()
         ' Xvfb has no window manager to minimize to; the window stays open.

@@ -42,7 +42,7 @@ Public Class NetworkTerminalTests
 
     <Fact>
     Public Sub AnUnreachableTerminalShowsTheRestartButton()
-        Dim answer = Programs.AnswerDialog("WindowsApplication2")
+        Dim answer = Programs.AnswerDialogs("WindowsApplication2", 1)
         Start("ST680")
         answer.Wait()
         Assert.True(Recorder.btnRestartSt680.Visible)

@@ -76,26 +76,16 @@ Public Class Programs
     End Sub
 
     ''' <summary>
-    ''' Answers, from another thread, the next dialog whose title matches: types the text, if any,
-    ''' then presses Return. For dialogs a test's own call shows and waits on.
+    ''' Answers, from another thread, the next dialogs with this title, one after another: types the
+    ''' text, if any, then presses Return. For dialogs a test's own call shows and waits on.
     ''' </summary>
-    Public Shared Function AnswerDialog(ByVal title As String, Optional ByVal text As String = "") As Threading.Tasks.Task
-        Return Threading.Tasks.Task.Run(
-            Sub()
-                WaitFor(Function() WindowTitles.Contains(title))
-                Thread.Sleep(300)
-                If text <> "" Then XDoTool("type --delay 30 """ & text & """")
-                XDoTool("key Return")
-            End Sub)
-    End Function
-
-    ''' <summary>Answers the next dialogs with this title, one after another, with Return.</summary>
-    Public Shared Function AnswerDialogs(ByVal title As String, ByVal count As Integer) As Threading.Tasks.Task
+    Public Shared Function AnswerDialogs(ByVal title As String, ByVal count As Integer, Optional ByVal text As String = "") As Threading.Tasks.Task
         Return Threading.Tasks.Task.Run(
             Sub()
                 For i As Integer = 1 To count
                     If Not WaitFor(Function() WindowTitles.Contains(title)) Then Throw New TimeoutException("no dialog " & title)
                     Thread.Sleep(300)
+                    If text <> "" Then XDoTool("type --delay 30 """ & text & """")
                     XDoTool("key Return")
                     WaitFor(Function() Not WindowTitles.Contains(title), 10)
                 Next
