@@ -103,10 +103,25 @@ Public Class IFaceUserManagementTests
         Assert.Equal(0, Students.Rows.Count)
     End Sub
 
+    ''' <summary>Clicks the middle of a grid's cell with the mouse, on the display.</summary>
+    Private Shared Sub ClickCell(ByVal grid As DataGridView, ByVal column As Integer, ByVal row As Integer)
+        Dim cell As Drawing.Rectangle = grid.RectangleToScreen(grid.GetCellDisplayRectangle(column, row, False))
+        Programs.XDoTool("mousemove " & (cell.X + cell.Width \ 2) & " " & (cell.Y + cell.Height \ 2) & " click 1")
+        Dim until As Date = Now.AddMilliseconds(700)
+        While Now < until
+            Application.DoEvents()
+        End While
+    End Sub
+
     <Fact>
     Public Sub PeopleAreChosenAndSearched()
         ReadBoth()
-        Student("1001")("Flags") = True
+        ClickCell(Manager.DgvStuLeft, 0, 2)
+        Assert.Equal({"2002"}, Manager.BSStudentRight.Cast(Of DataRowView).Select(Function(r) r("StuID").ToString))
+        Assert.Equal(3, Manager.DgvStuLeft.Rows.Count)
+        ClickCell(Manager.DgvStuLeft, 0, 0)
+        Assert.Equal(2, Manager.BSStudentRight.Count)
+        ClickCell(Manager.DGVStuRight, 0, 0)
         Assert.Equal(1, Manager.BSStudentRight.Count)
         Press(Manager.BtnSelectAll)
         Assert.Equal(4, Manager.BSStudentRight.Count)
@@ -161,12 +176,13 @@ Public Class IFaceUserManagementTests
         Manager.BSUserInfo.Position = Manager.BSUserInfo.Find("UserID", "777")
         ClickAnswering(Manager.BtnClearCardNumber, 1)
         Assert.Equal("", TerminalUsers.Rows.Find("777")("CardNumber"))
-        Press(Manager.btnMachNoCardNumber)
-        Assert.Equal(1, Manager.BSUserInfo.Count)
-        Press(Manager.btnMachNoCardNumber)
         Box("txtIndvUserID").Text = "778"
         Box("txtIndvCardnumber").Text = "6666"
         Press(Manager.BtnIndvInsert)
+        Press(Manager.btnMachNoCardNumber)
+        Assert.Equal(1, Manager.BSUserInfo.Count)
+        Press(Manager.btnMachNoCardNumber)
+        Assert.Equal(2, Manager.BSUserInfo.Count)
         Manager.ChkReadFingerFaceTmp.Checked = True
         Press(Manager.BtnReadAllUserInfoFromMach)
         Assert.Equal(2, TerminalUsers.Rows.Count)

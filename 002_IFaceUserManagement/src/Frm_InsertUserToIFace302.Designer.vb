@@ -1055,7 +1055,7 @@ Partial Class Frm_InsertUserToIFace302
         Me.btnMachNoCardNumber.Name = "btnMachNoCardNumber"
         Me.btnMachNoCardNumber.Size = New System.Drawing.Size(110, 31)
         Me.btnMachNoCardNumber.TabIndex = 11
-        Me.btnMachNoCardNumber.Tag = "0"
+        Me.btnMachNoCardNumber.Tag = "1"
         Me.btnMachNoCardNumber.Text = "卡片未設定記錄"
         Me.ToolTip1.SetToolTip(Me.btnMachNoCardNumber, "找出 『  機臺上 』 未設定卡號資料")
         Me.btnMachNoCardNumber.UseVisualStyleBackColor = True

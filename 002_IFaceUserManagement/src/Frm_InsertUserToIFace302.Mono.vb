@@ -26,4 +26,14 @@ Partial Public Class Frm_InsertUserToIFace302
         BSEmpCmp.Sort = "Flags"
         MyBase.OnLoad(e)
     End Sub
+
+    ''' <summary>
+    ''' Mono's DataGridView does not put the bound row into edit when a cell begins its edit, so a
+    ''' committed tick takes the row out of the filtered list at once, while the grid is still
+    ''' committing: it then commits the tick again into each row that moves up. The row begins its
+    ''' edit here, and leaves the list at the binding source's EndEdit, as it does on Windows.
+    ''' </summary>
+    Private Sub ChooseGrid_CellBeginEdit(ByVal sender As Object, ByVal e As DataGridViewCellCancelEventArgs) Handles DgvStuLeft.CellBeginEdit, DGVStuRight.CellBeginEdit, DGVEmpLeft.CellBeginEdit, DGVEmpRight.CellBeginEdit
+        CType(CType(sender, DataGridView).Rows(e.RowIndex).DataBoundItem, DataRowView).BeginEdit()
+    End Sub
 End Class
