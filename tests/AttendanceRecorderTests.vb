@@ -24,6 +24,17 @@ Public Class AttendanceRecorderTests
     End Sub
 
     <Fact>
+    Public Sub AChosenPortThatCannotOpenIsShownAndNotSaved()
+        Start("PRL578")
+        Recorder.txtCom.Text = Path.Combine(Folder, "no-such-port")
+        Dim answer = Programs.AnswerDialogs("WindowsApplication2", 1)
+        Recorder.Button3.PerformClick()
+        Assert.True(answer.Wait(40000), "無法開啓感應機 is shown")
+        Assert.Equal("", WindowsApplication2.My.MySettings.Default.ComPort1)
+        Assert.True(Recorder.Button3.Visible)
+    End Sub
+
+    <Fact>
     Public Sub TheRightPasswordCloses()
         Start("PRL578")
         Dim answer = Programs.AnswerDialogs("關閉感應程式確認", 1, "1234")

@@ -38,13 +38,21 @@ Public Class NetworkTerminalTests
         File.AppendAllText(Path.Combine(Folder, "sf6000-swipes.txt"), "777" & vbLf)
         Assert.True(PumpUntil(Function() CardRows.Count = 3))
         Assert.Equal("00000777", CardRows(2)("CARDNO"))
+        ' The backup keeps both batches through the ticks that follow.
+        Pump(2500)
+        Assert.Equal({"00012345", "34567890", "00000777"}, BackupLines.Select(Function(line) line.Split(","c)(1).Trim("'"c)))
     End Sub
 
     <Fact>
-    Public Sub AnUnreachableTerminalShowsTheRestartButton()
+    Public Sub AnUnreachableSf1000tIsPolledAgainFromTheRestartButton()
         Dim answer = Programs.AnswerDialogs("WindowsApplication2", 1)
-        Start("ST680")
+        Start("SF1000T")
         answer.Wait()
         Assert.True(Recorder.btnRestartSt680.Visible)
+        File.WriteAllLines(Path.Combine(Folder, "sf6000-swipes.txt"), {"4321"})
+        Recorder.btnRestartSt680.PerformClick()
+        Assert.True(PumpUntil(Function() CardRows.Count = 1))
+        Assert.Equal("00004321", CardRows(0)("CARDNO"))
+        Assert.False(Recorder.btnRestartSt680.Visible)
     End Sub
 End Class

@@ -534,7 +534,7 @@ Public Class form1
                 Me.Label14.Visible = False
             End If
         Else
-            If My.Settings.ComPort1 <> "" Then
+            If Me.txtCom.Text <> "" Then
                 Try
                     Select Case My.Settings.sensorType.ToUpper
                         Case MyClass1.SensorType.PRL578.ToString
@@ -734,11 +734,7 @@ Public Class form1
 
         Dim sw As System.IO.StreamWriter
         Try
-            If Not My.Computer.FileSystem.FileExists(AttandanceSecondaryBackUp) Then
-                sw = New System.IO.StreamWriter(AttandanceSecondaryBackUp)
-            Else
-                sw = New System.IO.StreamWriter(AttandanceSecondaryBackUp, True)
-            End If
+            sw = New System.IO.StreamWriter(AttandanceSecondaryBackUp, True)
 
             isSecWriteOk = True
         Catch ex As Exception
@@ -830,8 +826,9 @@ Public Class form1
 
     End Function
     Private Sub btnRestartSt680_Click(sender As Object, e As EventArgs) Handles btnRestartSt680.Click
-        If Me.TimReadST680.Enabled = False Then
-            Me.TimReadST680.Enabled = True
+        Dim poll As System.Windows.Forms.Timer = If(My.Settings.sensorType.ToUpper = "SF1000T", Me.TimReadSt6000, Me.TimReadST680)
+        If poll.Enabled = False Then
+            poll.Enabled = True
         End If
     End Sub
 
@@ -885,11 +882,7 @@ Public Class form1
         Dim isSecWriteOk As Boolean = False
         Dim sw As System.IO.StreamWriter
         Try
-            If Not My.Computer.FileSystem.FileExists(AttandanceSecondaryBackUp) Then
-                sw = New System.IO.StreamWriter(AttandanceSecondaryBackUp)
-            Else
-                sw = New System.IO.StreamWriter(AttandanceSecondaryBackUp, True)
-            End If
+            sw = New System.IO.StreamWriter(AttandanceSecondaryBackUp, True)
             isSecWriteOk = True
         Catch ex As Exception
             MsgBox("無法寫入到 [C:\VD20\EDUCATION05\EDUDATA\ATTSecondary]" & vbCrLf & "此錯誤不會影響到您的點名 除非 寫入資料庫也出現問題" & vbCrLf & "錯誤 ：" & vbCrLf & ex.Message)
