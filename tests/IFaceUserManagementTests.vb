@@ -103,10 +103,13 @@ Public Class IFaceUserManagementTests
         Assert.Equal(0, Students.Rows.Count)
     End Sub
 
-    ''' <summary>Clicks the middle of a grid's cell with the mouse, on the display.</summary>
+    ''' <summary>
+    ''' Clicks the middle of a grid's cell with the mouse, then puts the pointer back: the keys that
+    ''' answer dialogs go to the window under it.
+    ''' </summary>
     Private Shared Sub ClickCell(ByVal grid As DataGridView, ByVal column As Integer, ByVal row As Integer)
         Dim cell As Drawing.Rectangle = grid.RectangleToScreen(grid.GetCellDisplayRectangle(column, row, False))
-        Programs.XDoTool("mousemove " & (cell.X + cell.Width \ 2) & " " & (cell.Y + cell.Height \ 2) & " click 1")
+        Programs.XDoTool("mousemove " & (cell.X + cell.Width \ 2) & " " & (cell.Y + cell.Height \ 2) & " click 1 mousemove restore")
         Dim until As Date = Now.AddMilliseconds(700)
         While Now < until
             Application.DoEvents()
