@@ -110,10 +110,7 @@ Public Class IFaceUserManagementTests
     Private Shared Sub ClickCell(ByVal grid As DataGridView, ByVal column As Integer, ByVal row As Integer)
         Dim cell As Drawing.Rectangle = grid.RectangleToScreen(grid.GetCellDisplayRectangle(column, row, False))
         Programs.XDoTool("mousemove " & (cell.X + cell.Width \ 2) & " " & (cell.Y + cell.Height \ 2) & " click 1 mousemove restore")
-        Dim until As Date = Now.AddMilliseconds(700)
-        While Now < until
-            Application.DoEvents()
-        End While
+        RecorderTest.Pump(700)
     End Sub
 
     <Fact>

@@ -40,7 +40,7 @@ Public MustInherit Class RecorderTest
         Pump(1000)
     End Sub
 
-    Protected Shared Sub Pump(ByVal milliseconds As Integer)
+    Friend Shared Sub Pump(ByVal milliseconds As Integer)
         Dim until As Date = Now.AddMilliseconds(milliseconds)
         While Now < until
             Application.DoEvents()
