@@ -36,4 +36,15 @@ Partial Public Class Frm_InsertUserToIFace302
     Private Sub ChooseGrid_CellBeginEdit(ByVal sender As Object, ByVal e As DataGridViewCellCancelEventArgs) Handles DgvStuLeft.CellBeginEdit, DGVStuRight.CellBeginEdit, DGVEmpLeft.CellBeginEdit, DGVEmpRight.CellBeginEdit
         CType(CType(sender, DataGridView).Rows(e.RowIndex).DataBoundItem, DataRowView).BeginEdit()
     End Sub
+
+    ''' <summary>
+    ''' When the current row leaves the list, Mono's DataGridView makes the next row current but hands
+    ''' the binding source that row's index from before the removal, one past it; the binding source's
+    ''' EndEdit then ended another row's edit, and the next tick stayed. The binding source follows the
+    ''' grid's current row again here, as on Windows.
+    ''' </summary>
+    Private Sub ChooseGrid_RowsRemoved(ByVal sender As Object, ByVal e As DataGridViewRowsRemovedEventArgs) Handles DgvStuLeft.RowsRemoved, DGVStuRight.RowsRemoved, DGVEmpLeft.RowsRemoved, DGVEmpRight.RowsRemoved
+        Dim grid As DataGridView = CType(sender, DataGridView)
+        If grid.CurrentCell IsNot Nothing Then CType(grid.DataSource, BindingSource).Position = grid.CurrentCell.RowIndex
+    End Sub
 End Class
