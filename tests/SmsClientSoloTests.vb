@@ -83,9 +83,8 @@ Public Class SmsClientSoloTests
     <Fact>
     Public Sub TooFewArgumentsLogTheFormatError()
         SaveSettingsWithDatabaseRoot()
-        RunUntil("acc1 pw1 王小明", Function() LoggedRows.Count > 0 AndAlso File.Exists(Path.Combine(_home, "TraceLog.Txt")))
+        RunUntil("acc1 pw1 王小明", Function() LoggedRows.Count > 0 AndAlso File.ReadAllText(Path.Combine(_home, "TraceLog.Txt")).Contains("簡訊格式錯誤"))
         Assert.Equal("簡訊格式錯誤", LoggedRows(0)("send_Stat"))
         Assert.Equal("0", LoggedRows(0)("IsSendSucc"))
-        Assert.True(Programs.WaitFor(Function() File.ReadAllText(Path.Combine(_home, "TraceLog.Txt")).Contains("簡訊格式錯誤")))
     End Sub
 End Class
