@@ -209,16 +209,10 @@ Public Class IFaceUserManagementTests
         Manager.chkInsertCardNumber.Checked = True
         Box("txtIndvCardnumber").Text = ""
         File.AppendAllText(Path.Combine(_folder, "zkem-swipes.txt"), "3000000000" & vbLf)
-        Assert.True(Programs.WaitFor(Function()
-                                         Application.DoEvents()
-                                         Return Box("txtIndvCardnumber").Text = "3000000000"
-                                     End Function, 10))
+        Assert.True(RecorderTest.PumpUntil(Function() Box("txtIndvCardnumber").Text = "3000000000", 10))
         Dim answer = Programs.AnswerDialogs(Title, 1)
         File.AppendAllText(Path.Combine(_folder, "zkem-swipes.txt"), "4242" & vbLf)
-        Assert.True(Programs.WaitFor(Function()
-                                         Application.DoEvents()
-                                         Return answer.IsCompleted
-                                     End Function, 20), "the card's holder is shown")
+        Assert.True(RecorderTest.PumpUntil(Function() answer.IsCompleted, 20), "the card's holder is shown")
         Assert.Equal("3000000000", Box("txtIndvCardnumber").Text)
     End Sub
 

@@ -48,7 +48,7 @@ Public MustInherit Class RecorderTest
         End While
     End Sub
 
-    Protected Shared Function PumpUntil(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 20) As Boolean
+    Friend Shared Function PumpUntil(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 20) As Boolean
         Return Programs.WaitFor(Function()
                                     Application.DoEvents()
                                     Return condition()
