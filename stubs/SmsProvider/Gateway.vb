@@ -9,10 +9,7 @@ Imports System.Web
 
 Module Gateway
 
-    Sub Serve()
-        Dim listener As New HttpListener
-        listener.Prefixes.Add("http://*:80/")
-        listener.Start()
+    Sub Serve(ByVal listener As HttpListener)
         Do
             Dim context As HttpListenerContext = listener.GetContext()
             Dim reply As String

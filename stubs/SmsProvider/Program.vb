@@ -14,10 +14,16 @@ Module Program
     Sub Main(ByVal args() As String)
         UsersFile = Path.GetFullPath(args(0))
         OutboxFile = Path.GetFullPath(args(1))
-        Dim tds As New Thread(AddressOf TdsServer.Serve) With {.IsBackground = True}
+        ' Both listen before the line is written: a caller that reads it may connect at once.
+        Dim tdsListener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 1433)
+        tdsListener.Start()
+        Dim httpListener As New Net.HttpListener
+        httpListener.Prefixes.Add("http://*:80/")
+        httpListener.Start()
+        Dim tds As New Thread(Sub() TdsServer.Serve(tdsListener)) With {.IsBackground = True}
         tds.Start()
         Console.WriteLine("SmsProvider: users " & UsersFile & ", outbox " & OutboxFile)
-        Gateway.Serve()
+        Gateway.Serve(httpListener)
     End Sub
 
     ''' <summary>The users file as rows of fields, the header first.</summary>
