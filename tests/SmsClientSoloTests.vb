@@ -81,6 +81,15 @@ Public Class SmsClientSoloTests
     End Sub
 
     <Fact>
+    Public Sub ASendThatCannotReachTheGatewayIsLoggedAndShownInABalloon()
+        SaveSettingsWithDatabaseRoot()
+        Dim balloonShown As Func(Of Boolean) = Function() Programs.WindowTitles.Any(Function(t) t.StartsWith(CStr(LoggedRows(0)("send_Stat"))))
+        ' A balloon of the UI thread's tray window closes itself after its ten seconds.
+        RunUntil("acc1 pw1 王小明 0912345678 明天放假", Function() balloonShown() AndAlso Programs.WaitFor(Function() Not balloonShown(), 20))
+        Assert.Equal("0", LoggedRows(0)("IsSendSucc"))
+    End Sub
+
+    <Fact>
     Public Sub TooFewArgumentsLogTheFormatError()
         SaveSettingsWithDatabaseRoot()
         RunUntil("acc1 pw1 王小明", Function() LoggedRows.Count > 0 AndAlso File.ReadAllText(Path.Combine(_home, "TraceLog.Txt")).Contains("簡訊格式錯誤"))

@@ -166,6 +166,7 @@ Public Class Form1
                 Form2.NotifyIcon1.ShowBalloonTip(10000, "傳送簡訊失敗", eq.Message, ToolTipIcon.[Error])
                 Exit Sub
             Finally
+                Trace.Listeners.Remove(myTextListener)
                 myTextListener.Close()
                 traceFile.Close()
             End Try
@@ -181,8 +182,8 @@ Public Class Form1
 
 
         Dim writedbfargs(7) As Object
-        ' The eight slots follow the delegate parameter order. Slot 7 is always "1", so grid rows
-        ' added from this thread are white when IsSendSucc is "1" and gold otherwise.
+        ' The eight slots follow the delegate parameter order. Slot 7 becomes the log write's
+        ' result, "1" only when the row reached sms.mdb.
         writedbfargs(7) = "1"
 
         ' The one item is enqueued before Start, so the loop sees it. The thread ends once the
@@ -197,9 +198,10 @@ Public Class Form1
             Catch ex As Exception
                 With Now
                     ' Only the first 25 characters of the error are stored as the send status.
-                    writeToSmsSendLog(smsMsg1.mobileNo, smsMsg1.recipient, smsMsg1.smsMsg, .Year & .Month.ToString.PadLeft(2, "0") & .Day.ToString.PadLeft(2, "0"), .Hour.ToString.PadLeft(2, "0") & ":" & .Minute.ToString.PadLeft(2, "0") & ":" & .Second.ToString.PadLeft(2, "0"), Microsoft.VisualBasic.Left(ex.Message, 25), "0", "0")
+                    Me.Invoke(WriteToAccess, New Object() {smsMsg1.mobileNo, smsMsg1.recipient, smsMsg1.smsMsg, .Year & .Month.ToString.PadLeft(2, "0") & .Day.ToString.PadLeft(2, "0"), .Hour.ToString.PadLeft(2, "0") & ":" & .Minute.ToString.PadLeft(2, "0") & ":" & .Second.ToString.PadLeft(2, "0"), Microsoft.VisualBasic.Left(ex.Message, 25), "0", "0"})
                 End With
-                Form2.NotifyIcon1.ShowBalloonTip(10000, "傳送簡訊失敗", ex.Message, ToolTipIcon.[Error])
+                ' Form2's default instance is per thread, so the balloon is shown from the UI thread.
+                Me.Invoke(New MethodInvoker(Sub() Form2.NotifyIcon1.ShowBalloonTip(10000, "傳送簡訊失敗", ex.Message, ToolTipIcon.[Error])))
                 ' Waits one second before moving on to the next queued item.
                 Threading.Thread.Sleep(1000)
                 Continue Do
@@ -219,7 +221,7 @@ Public Class Form1
 
             ' Both calls run on the UI thread, because the log and grid touch Form2 controls.
             ' Slots 0 to 7 become the eight string arguments in order.
-            Me.BeginInvoke(WriteToAccess, writedbfargs)
+            writedbfargs(7) = Me.Invoke(WriteToAccess, writedbfargs)
             Me.BeginInvoke(dd, writedbfargs)
             Threading.Thread.Sleep(1000)
 
@@ -289,8 +291,8 @@ Public Class Form1
                 Return 0
             End Try
 
+            Dim myTextListener As New TextWriterTraceListener(traceFile)
             Try
-                Dim myTextListener As New TextWriterTraceListener(traceFile)
 
                 Trace.Listeners.Add(myTextListener)
                 Trace.WriteLine("***************" & Now.ToString() & "***************")
@@ -307,6 +309,7 @@ Public Class Form1
                 Form2.NotifyIcon1.ShowBalloonTip(10000, "寫入資料庫時發生錯誤", exq.Message, ToolTipIcon.[Error])
                 Return 0
             Finally
+                Trace.Listeners.Remove(myTextListener)
                 traceFile.Close()
             End Try
             Form2.NotifyIcon1.ShowBalloonTip(10000, "寫入資料庫時發生錯誤", ex.Message, ToolTipIcon.[Error])
@@ -363,6 +366,7 @@ Public Class Form1
                 ' A trace failure here propagates to the caller instead of returning "0".
                 Throw New Exception(exq.Message)
             Finally
+                Trace.Listeners.Remove(myTextListener)
                 myTextListener.Close()
                 traceFile.Close()
             End Try

@@ -9,10 +9,9 @@ Public Class Form2
         Dim newFolder As String
         Do While True
             newFolder = Nothing
-            ' The Cancel button returns an empty string, which is checked as a path; only typing
-            ' CANCEL leaves the loop.
+            ' The Cancel button returns an empty string; it, CANCEL or 取消 leaves the loop.
             newFolder = InputBox("請您輸入新路徑 (Cancel = '取消')" & vbCrLf & vbCrLf & "eg: C: Or \\ServerName Or \\192.168.0.1", , My.Settings.AccessDBRoot.Trim)
-            If newFolder.Trim.ToUpper = "CANCEL" Then Exit Do
+            If newFolder.Trim = "" OrElse newFolder.Trim.ToUpper = "CANCEL" OrElse newFolder.Trim = "取消" Then Exit Do
             ' A folder is accepted only if sms.mdb exists at this fixed path under it; for
             ' example, "\\Server" is checked as "\\Server\VD20\Education05\EduData\sms.mdb".
             If My.Computer.FileSystem.FileExists(newFolder.Trim & "\VD20\Education05\EduData\sms.mdb") Then

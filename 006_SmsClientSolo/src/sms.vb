@@ -39,9 +39,9 @@ Friend Module Module1
 
 
         'Send parameters
+        Dim response As WebResponse
         Try
             Dim request As HttpWebRequest
-            Dim response As WebResponse
             Dim receiveStream As Stream
             Dim readStream As StreamReader
             request = HttpWebRequest.Create(query)
@@ -61,6 +61,7 @@ Friend Module Module1
             Return Mid(sendstat, InStr(sendstat, "=") + 1).Trim
 
         Catch ex As Exception
+            If response IsNot Nothing Then response.Close()
             Throw ex
         End Try
     End Function
@@ -77,7 +78,7 @@ Friend Module Module1
         Using cn
 
             Try
-                cn.ConnectionString = locAccess_cnstr("")
+                cn.ConnectionString = locAccess_cnstr(My.Settings.AccessDBRoot + "\VD20\Education05\EduData\sms.mdb")
                 cmd.Connection = cn
             Catch ex As Exception
                 Return dbLogMsg.UnableToConnectToDB.ToString & " : " & ex.Message
@@ -146,7 +147,7 @@ Public Class functions
     Public Function UnicodetoBig5(ByVal strUnicode As String) As String
 
         Dim strStringsUnicode As Byte() = System.Text.Encoding.Unicode.GetBytes(strUnicode)
-        Dim strStringsAscii As Byte() = System.Text.Encoding.Convert(System.Text.Encoding.Unicode, System.Text.Encoding.ASCII, _
+        Dim strStringsAscii As Byte() = System.Text.Encoding.Convert(System.Text.Encoding.Unicode, System.Text.Encoding.GetEncoding(950), _
         strStringsUnicode)
         Return System.Text.Encoding.GetEncoding(950).GetString(strStringsAscii)
 
@@ -156,7 +157,7 @@ Public Class functions
     Public Function Big5toUnicode(ByVal strBig5 As String) As String
 
         Dim strStringsAscii As Byte() = System.Text.Encoding.Unicode.GetBytes(strBig5)
-        Dim strStringsUnicode As Byte() = System.Text.Encoding.Convert(System.Text.Encoding.ASCII, System.Text.Encoding.Unicode, _
+        Dim strStringsUnicode As Byte() = System.Text.Encoding.Convert(System.Text.Encoding.Unicode, System.Text.Encoding.GetEncoding(950), _
         strStringsAscii)
         Return System.Text.Encoding.GetEncoding(950).GetString(strStringsUnicode)
 
