@@ -61,10 +61,11 @@ Module Module1
             ' 將 結果 從原本的編碼 Unicode(記憶裡的編碼) 轉為
             ' 一般顯示的編碼(Unicode 的 Byte Array)
             _resultArr = _encode.GetBytes(_result)
-            MsgBox(System.Text.Encoding.GetEncoding(950).GetString(_resultArr))
+            MsgBox(_encode.GetString(_resultArr))
 
 
             _Len = _result.IndexOf(Chr(13) & Chr(10))
+            If _Len < 0 Then _Len = _result.Length
             _SendLogRes = writeToSmsSendLog(Args.CommandLineArgs(3), Args.CommandLineArgs(2), Args.CommandLineArgs(6), _result.Substring(0, _Len), IIf(_result.Contains("發送成功"), "1", "0"))
             If _SendLogRes <> dbLogMsg.Successful.ToString Then
                 Console.WriteLine("寫入簡訊登入檔失敗 : " & _SendLogRes.ToString, MsgBoxStyle.Critical)
@@ -89,6 +90,8 @@ Module Module1
                                       System.Text.Encoding.Default)
         recipient = HttpUtility.UrlEncode(recipient, _
                                       System.Text.Encoding.Default)
+        account = HttpUtility.UrlEncode(account, System.Text.Encoding.Default)
+        password = HttpUtility.UrlEncode(password, System.Text.Encoding.Default)
         url &= "acc=" & account & "&pw=" & password & "&rec=" & _
             recipient & "&mob=" & mobile & "&advdate=" & advdate & "&advtime=" & advtime & "&msg=" & message
 
@@ -102,6 +105,8 @@ Module Module1
         reader = New StreamReader(_WebResStream, System.Text.Encoding.Default)
 
         responseFromServer = reader.ReadToEnd()
+        reader.Close()
+        _WebRes.Close()
 
         Return Mid(responseFromServer, InStr(responseFromServer, "=") + 1).Trim
 

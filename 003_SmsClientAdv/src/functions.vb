@@ -10,7 +10,7 @@ Public Class functions
         'Function to convert Unicode to Big5 
         Dim strBig5 As String
         Dim unicodeenc As Byte() = Encoding.Unicode.GetBytes(strUnicode)
-        Dim big5enc As Byte() = Encoding.Convert(Encoding.Unicode, Encoding.ASCII, unicodeenc)
+        Dim big5enc As Byte() = Encoding.Convert(Encoding.Unicode, Encoding.GetEncoding(950), unicodeenc)
         Dim big5dec As Encoding = Encoding.GetEncoding(950)
         strBig5 = big5dec.GetString(big5enc)
         Return strBig5
@@ -20,7 +20,7 @@ Public Class functions
         'Function to convert Big5 to Unicode
         Dim strUnicode As String
         Dim unicodeenc As Byte() = Encoding.Unicode.GetBytes(strBig5)
-        Dim big5enc As Byte() = Encoding.Convert(Encoding.ASCII, Encoding.Unicode, unicodeenc)
+        Dim big5enc As Byte() = Encoding.Convert(Encoding.Unicode, Encoding.GetEncoding(950), unicodeenc)
         Dim big5dec As Encoding = Encoding.GetEncoding(950)
         strUnicode = big5dec.GetString(big5enc)
         Return strUnicode
