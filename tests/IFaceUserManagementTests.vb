@@ -97,10 +97,26 @@ Public Class IFaceUserManagementTests
     End Sub
 
     <Fact>
-    Public Sub AWrongFolderShowsTheError()
+    Public Sub AWrongFolderShowsTheErrorAndTheNextReadWorks()
         Manager.TxtEduDataPath.Text = Path.Combine(_folder, "nowhere")
         ClickAnswering(Manager.BtnRetrieveStudent, 1)
         Assert.Equal(0, Students.Rows.Count)
+        ' A folder without the table: the first read's query fails after the connection opened.
+        Manager.TxtEduDataPath.Text = _pubData
+        ClickAnswering(Manager.BtnRetrieveStudent, 1)
+        Dim connection As Object = GetType(Frm_InsertUserToIFace302).GetField("OledbCn", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Manager)
+        Assert.Equal(ConnectionState.Closed, CType(connection.State, ConnectionState))
+        Manager.TxtEduDataPath.Text = _eduData
+        Press(Manager.BtnRetrieveStudent)
+        Assert.Equal(4, Students.Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub TheReadingMessageClosedByTheUserShowsAgain()
+        Frm_Message.MyMessageBox("學生資料讀取中 。。。。", "", 0)
+        Application.OpenForms.Cast(Of Form).Single(Function(f) f.Visible AndAlso f.Controls.OfType(Of Label).Any(Function(l) l.Text = "學生資料讀取中 。。。。")).Close()
+        ReadBoth()
+        Assert.Equal(4, Students.Rows.Count)
     End Sub
 
     ''' <summary>
@@ -262,6 +278,25 @@ Public Class IFaceUserManagementTests
         Assert.Equal(1, Manager.BSStudentCmp.Count)
         ClickAnswering(Manager.BtnUpdateToMach_And_System, 3)
         Assert.Equal("501", Programs.ReadDbf(Path.Combine(_eduData, "student.dbf")).Single(Function(r) r("StudF01") = "1001")("StudF44"))
+    End Sub
+
+    <Fact>
+    Public Sub NamesAreComparedWithNoTerminalUsersAndThenWithNoStaff()
+        Dim noStaff As String = Path.Combine(_folder, "NoStaff")
+        Directory.CreateDirectory(noStaff)
+        File.Copy(Path.Combine(Programs.Repo, "002_IFaceUserManagement", "data", "PubData", "Employee.dbf"), Path.Combine(noStaff, "Employee.dbf"))
+        Manager.TxtPubDataPath.Text = noStaff
+        ReadBoth()
+        Connect()
+        Press(Manager.BtnCmpName)
+        Assert.Equal(0, Manager.DataSet1.Tables("DupNames").Rows.Count)
+        Assert.Equal(False, Student("1001")("Flags"))
+        Box("txtIndvUserID").Text = "501"
+        Box("txtIndvName").Text = "王小明"
+        Box("txtIndvCardnumber").Text = "0"
+        Press(Manager.BtnIndvInsert)
+        Press(Manager.BtnCmpName)
+        Assert.Equal("501", Student("1001")("MachID"))
     End Sub
 
     <Fact>

@@ -55,7 +55,7 @@ Partial Public Class Frm_InsertUserToIFace302
                             ' The 250 ms pause makes the next generated ID on the same day differ
                             ' from this one by at least 250 ms of clock time.
                             Threading.Thread.Sleep(250)
-                            If DataSet1.Tables("Employee").Select("MachID = '" & aRow("MachID") & "'").Count > 0 Then GoTo 1
+                            If DataSet1.Tables("Student").Select("MachID = '" & aRow("MachID") & "'").Count > 0 Then GoTo 1
                         End If
                         aRow("Name1") = oledbDr("StudF03")
                         aRow("Name2") = oledbDr("StudF04")
@@ -75,7 +75,7 @@ Partial Public Class Frm_InsertUserToIFace302
                 ' message. The Finally block still closes the reader and connection first.
                 Throw ex
             Finally
-                oledbDr.Close()
+                If oledbDr IsNot Nothing Then oledbDr.Close()
                 oledbCmd.Connection.Close()
 
             End Try
@@ -264,7 +264,7 @@ Partial Public Class Frm_InsertUserToIFace302
             Catch ex As Exception
                 Throw ex
             Finally
-                oledbDr.Close()
+                If oledbDr IsNot Nothing Then oledbDr.Close()
                 oledbCmd.Connection.Close()
 
             End Try

@@ -288,7 +288,7 @@ Partial Public Class Frm_InsertUserToIFace302
         If Me.TxtStudentSrch.Text.Trim.Length > 0 Then
             ' The text is matched against id, name and card number together; an empty or blank
             ' search removes the filter.
-            BSStudentLeft.Filter = "StuId like '%" & Me.TxtStudentSrch.Text & "%' Or Name1 like '%" & Me.TxtStudentSrch.Text & "%' or CardNumber Like '%" & TxtStudentSrch.Text & "%'"
+            BSStudentLeft.Filter = "StuId like '%" & Me.TxtStudentSrch.Text.Replace("'", "''") & "%' Or Name1 like '%" & Me.TxtStudentSrch.Text.Replace("'", "''") & "%' or CardNumber Like '%" & TxtStudentSrch.Text.Replace("'", "''") & "%'"
         Else
             Me.BSStudentLeft.RemoveFilter()
         End If
@@ -297,7 +297,7 @@ Partial Public Class Frm_InsertUserToIFace302
 
     Private Sub TxtEmpSrch_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtEmpSrch.TextChanged
         If Me.TxtEmpSrch.Text.Trim.Length > 0 Then
-            BsEmpLeft.Filter = "EmpId like '%" & Me.TxtEmpSrch.Text & "%' Or Name1 like '%" & Me.TxtEmpSrch.Text & "%' or CardNumber Like '%" & TxtEmpSrch.Text & "%'"
+            BsEmpLeft.Filter = "EmpId like '%" & Me.TxtEmpSrch.Text.Replace("'", "''") & "%' Or Name1 like '%" & Me.TxtEmpSrch.Text.Replace("'", "''") & "%' or CardNumber Like '%" & TxtEmpSrch.Text.Replace("'", "''") & "%'"
         Else
             Me.BsEmpLeft.RemoveFilter()
         End If
@@ -380,7 +380,7 @@ Partial Public Class Frm_InsertUserToIFace302
 
     Private Sub TextBox1_TextChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtUserInfo.TextChanged
         If Me.TxtUserInfo.Text.Trim.Length <= 0 Then Me.BSUserInfo.RemoveFilter() : Exit Sub
-        BSUserInfo.Filter = "UserID Like '%" & TxtUserInfo.Text.Trim & "%' Or Username like '%" & TxtUserInfo.Text.Trim & "%' Or CardNumber like '%" & TxtUserInfo.Text.Trim & "%'"
+        BSUserInfo.Filter = "UserID Like '%" & TxtUserInfo.Text.Trim.Replace("'", "''") & "%' Or Username like '%" & TxtUserInfo.Text.Trim.Replace("'", "''") & "%' Or CardNumber like '%" & TxtUserInfo.Text.Trim.Replace("'", "''") & "%'"
     End Sub
 
     Private Sub DGVUserInfo_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DGVUserInfo.CellContentClick

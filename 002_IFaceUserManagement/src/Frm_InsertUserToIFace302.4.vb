@@ -41,7 +41,7 @@ Partial Public Class Frm_InsertUserToIFace302
             For Each row As DataRow In Me.DataSet1.Tables("Student").Rows
                 ' A student counts as not enrolled when MachID is blank or no machine user has
                 ' that UserID. Each one adds a leading "Or " fragment.
-                If row("MachID") = "" OrElse Not Me.zKinst.GetUserInfoDatatable.Select("UserID = '" & row("MachID") & "'").Count > 0 Then
+                If row("MachID").ToString = "" OrElse Not Me.zKinst.GetUserInfoDatatable.Select("UserID = '" & row("MachID") & "'").Count > 0 Then
                     mystring.Append("Or StuID = '" & row("StuID") & "' ")
                 End If
             Next
@@ -87,7 +87,7 @@ Partial Public Class Frm_InsertUserToIFace302
             Dim mystring As StringBuilder = New StringBuilder
 
             For Each row As DataRow In Me.DataSet1.Tables("Employee").Rows
-                If row("MachID") = "" OrElse Not Me.zKinst.GetUserInfoDatatable.Select("UserID = '" & row("MachID") & "'").Count > 0 Then
+                If row("MachID").ToString = "" OrElse Not Me.zKinst.GetUserInfoDatatable.Select("UserID = '" & row("MachID") & "'").Count > 0 Then
                     mystring.Append("Or EmpID = '" & row("EmpID") & "' ")
                 End If
             Next
@@ -286,9 +286,8 @@ Partial Public Class Frm_InsertUserToIFace302
         End If
 
         ' Sorting by UserName puts equal names next to each other. Only the second and later
-        ' copies are recorded: A, A, B gives one DupNames row. CopyToDataTable throws if the
-        ' machine has no users.
-        SortedDt = DirectCast(mydt.Select("", "UserName"), IEnumerable(Of System.Data.DataRow)).CopyToDataTable
+        ' copies are recorded: A, A, B gives one DupNames row.
+        SortedDt = New DataView(mydt, "", "UserName", DataViewRowState.CurrentRows).ToTable
 
         '  Gather machine duplicated names. ; -----
 
@@ -318,7 +317,7 @@ Partial Public Class Frm_InsertUserToIFace302
 
         PreviousValue = ""
 
-        SortedDt = DirectCast(Me.DataSet1.Tables("Student").Select("", "Name1"), IEnumerable(Of System.Data.DataRow)).CopyToDataTable
+        SortedDt = New DataView(Me.DataSet1.Tables("Student"), "", "Name1", DataViewRowState.CurrentRows).ToTable
 
         For Each student As DataRow In DirectCast(SortedDt, DataTable).Rows
 
@@ -336,8 +335,8 @@ Partial Public Class Frm_InsertUserToIFace302
 
             ' Every student row whose name is also an employee's name adds the first such employee
             ' with type 1. Two students with that name add the same employee twice.
-            If Me.DataSet1.Tables("Employee").Select("Name1 = '" & student("Name1").ToString.Trim & "'").Count > 0 Then
-                DpRow = Me.DataSet1.Tables("Employee").Select("Name1 = '" & student("Name1").ToString.Trim & "'")(0)
+            If Me.DataSet1.Tables("Employee").Select("Name1 = '" & student("Name1").ToString.Trim.Replace("'", "''") & "'").Count > 0 Then
+                DpRow = Me.DataSet1.Tables("Employee").Select("Name1 = '" & student("Name1").ToString.Trim.Replace("'", "''") & "'")(0)
 
                 myRow = Me.DataSet1.Tables("DupNames").NewRow
                 myRow("UserID") = DpRow("EmpID").ToString
@@ -358,7 +357,7 @@ Partial Public Class Frm_InsertUserToIFace302
 
         PreviousValue = ""
 
-        SortedDt = DirectCast(Me.DataSet1.Tables("Employee").Select("", "Name1"), IEnumerable(Of System.Data.DataRow)).CopyToDataTable
+        SortedDt = New DataView(Me.DataSet1.Tables("Employee"), "", "Name1", DataViewRowState.CurrentRows).ToTable
 
         For Each student As DataRow In DirectCast(SortedDt, DataTable).Rows
 
@@ -388,14 +387,14 @@ Partial Public Class Frm_InsertUserToIFace302
 
             ' DupNames holds names of every type, so a name repeated on the machine, among
             ' students, or shared with an employee blocks matching.
-            If Me.DataSet1.Tables("DupNames").Select("UserName = '" & student.Item("Name1").ToString & "'").Count > 0 Then
+            If Me.DataSet1.Tables("DupNames").Select("UserName = '" & student.Item("Name1").ToString.Replace("'", "''") & "'").Count > 0 Then
                 Continue For
             End If
 
-            If mydt.Select("UserName = '" & student.Item("Name1") & "'").Count > 0 Then
+            If mydt.Select("UserName = '" & student.Item("Name1").ToString.Replace("'", "''") & "'").Count > 0 Then
                 ' The first machine user with this name supplies the MachID. Matching is exact, so
                 ' the cleaned names from the blank-removal step matter here.
-                student("MachID") = mydt.Select("UserName = '" & student.Item("Name1") & "'")(0)("UserID")
+                student("MachID") = mydt.Select("UserName = '" & student.Item("Name1").ToString.Replace("'", "''") & "'")(0)("UserID")
                 student("Flags") = True
 
             End If
@@ -410,12 +409,12 @@ Partial Public Class Frm_InsertUserToIFace302
             ' matched by a name not in DupNames.
             emp("Flags") = False
 
-            If Me.DataSet1.Tables("DupNames").Select("UserName = '" & emp.Item("Name1").ToString & "'").Count > 0 Then
+            If Me.DataSet1.Tables("DupNames").Select("UserName = '" & emp.Item("Name1").ToString.Replace("'", "''") & "'").Count > 0 Then
                 Continue For
             End If
 
-            If mydt.Select("UserName = '" & emp.Item("Name1") & "'").Count > 0 Then
-                emp("MachID") = mydt.Select("UserName = '" & emp.Item("Name1") & "'")(0)("UserID")
+            If mydt.Select("UserName = '" & emp.Item("Name1").ToString.Replace("'", "''") & "'").Count > 0 Then
+                emp("MachID") = mydt.Select("UserName = '" & emp.Item("Name1").ToString.Replace("'", "''") & "'")(0)("UserID")
                 emp("Flags") = True
             End If
         Next

@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 
 Public Class Frm_Message
-    Private Shared d As New Form
+    Private Shared WithEvents d As New Form
     Private Shared WithEvents Timer1 As New System.Windows.Forms.Timer
     Private Shared MsgLabel As New System.Windows.Forms.Label
     Shared Sub New()
@@ -38,6 +38,10 @@ Public Class Frm_Message
 
     Private Shared Sub Timer1_Tick1(sender As Object, e As EventArgs) Handles Timer1.Tick
         MyMessageBox_Close()
+    End Sub
+    Private Shared Sub d_FormClosing(sender As Object, e As FormClosingEventArgs) Handles d.FormClosing
+        ' The user's close only hides the one shared form, so the next message can still show it.
+        If e.CloseReason = CloseReason.UserClosing Then e.Cancel = True : MyMessageBox_Close()
     End Sub
     Public Shared Sub MyMessageBox_Close()
         Frm_Message.Timer1.Enabled = False
