@@ -44,13 +44,34 @@ Public Class NetworkTerminalTests
     End Sub
 
     <Fact>
+    Public Sub AnSf1000tBatchThatCouldNotBeStoredIsReadAgain()
+        Dim table As String = Path.Combine(Data, "TMPDATA", "CardData.dbf")
+        File.Move(table, table & ".away")
+        File.WriteAllLines(Path.Combine(Folder, "sf6000-swipes.txt"), {"2468"})
+        ' The insert's error is answered once the table is back, for the next poll to store it.
+        Dim answer = Threading.Tasks.Task.Run(
+            Sub()
+                Programs.WaitFor(Function() Programs.WindowTitles.Contains("WindowsApplication2"))
+                File.Move(table & ".away", table)
+                Programs.XDoTool("key Return")
+            End Sub)
+        Start("SF1000T")
+        Assert.True(PumpUntil(Function() answer.IsCompleted AndAlso CardRows.Count = 1))
+        Assert.Equal("00002468", CardRows(0)("CARDNO"))
+    End Sub
+
+    <Fact>
     Public Sub AnUnreachableSf1000tIsPolledAgainFromTheRestartButton()
         Dim answer = Programs.AnswerDialogs("WindowsApplication2", 1)
         Start("SF1000T")
         answer.Wait()
         Assert.True(Recorder.btnRestartSt680.Visible)
-        File.WriteAllLines(Path.Combine(Folder, "sf6000-swipes.txt"), {"4321"})
+        ' A long outage: more failed polls than 16 bits count.
+        Dim retries = GetType(WindowsApplication2.form1).GetField("RetryTimes", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        retries.SetValue(Recorder, Convert.ChangeType(UInt16.MaxValue, retries.FieldType))
         Recorder.btnRestartSt680.PerformClick()
+        Pump(1500)
+        File.WriteAllLines(Path.Combine(Folder, "sf6000-swipes.txt"), {"4321"})
         Assert.True(PumpUntil(Function() CardRows.Count = 1))
         Assert.Equal("00004321", CardRows(0)("CARDNO"))
         Assert.False(Recorder.btnRestartSt680.Visible)

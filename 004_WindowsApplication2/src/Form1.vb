@@ -17,7 +17,7 @@ Public Class form1
         ThreadSimpleAttendanceForm.Abort()
         If P.HasExited = False Then P.CloseMainWindow()
         Select Case My.Settings.sensorType.ToUpper
-            Case CInt(MyClass1.SensorType.PRL578_YOYO).ToString
+            Case MyClass1.SensorType.PRL578_YOYO.ToString
                 SPort_BlackYoYo.Close()
             Case "SF1000T"
                 sf6000.CloseAllComm()
@@ -35,7 +35,7 @@ Public Class form1
     ''' <summary>
     ''' This counter is shared by both network terminal timers. Zero means the last poll succeeded.
     ''' </summary>
-    Dim RetryTimes As UInt16 = 0
+    Dim RetryTimes As Integer = 0
     Dim dbfsqlcn2 As New OleDb.OleDbConnection
     Dim dbfsqlcmd2 As New OleDb.OleDbCommand
     Dim dbfsqldr2 As OleDb.OleDbDataReader
@@ -570,6 +570,7 @@ Public Class form1
             If dbfsqlcmd2.Connection.State = ConnectionState.Closed Then dbfsqlcmd2.Connection.Open()
             dbfsqlcmd2.CommandText = "select sysf01 from sysPwd"
             t = dbfsqlcmd2.ExecuteScalar
+            dbfsqlcmd2.Connection.Close()
 
             If t <> _str Then
                 MsgBox("密碼錯誤", , "系統訊息")
@@ -667,11 +668,12 @@ Public Class form1
                         Me.SF6000History.his = New sf6000.HSF6000History(129) {}
                         sf6000.ReadHistory(1, Me.SF6000History)
                         If Not (sf6000.TimeOut()) Then
-                            Me.St6000WriteToDBF()
-                            ' The terminal's history is cleared only after a read without timeout
-                            ' and a full write pass, so records are removed from the device only
-                            ' once they have been passed to the database.
-                            sf6000.DeleteHistory(My.Settings.St680MachNo)
+                            If Me.St6000WriteToDBF() Then
+                                ' The terminal's history is cleared only after a read without
+                                ' timeout and a write pass that stored every record, so records
+                                ' are removed from the device only once they are in the database.
+                                sf6000.DeleteHistory(My.Settings.St680MachNo)
+                            End If
                         End If
                     End If
                     Me.TimReadSt6000.Interval = 1000
@@ -721,7 +723,8 @@ Public Class form1
     End Sub
     ''' <summary>
     ''' The backup file is appended to, or created if it is missing. If it cannot be opened, only
-    ''' the backup lines are skipped and the database inserts still run.
+    ''' the backup lines are skipped and the database inserts still run. True when every record
+    ''' of the batch was inserted.
     ''' </summary>
     Private Function St6000WriteToDBF() As Boolean
         Dim strCardNo As String = ""
@@ -743,6 +746,7 @@ Public Class form1
 
         Try
             If dbfsqlcmd.Connection.State = ConnectionState.Closed Then dbfsqlcmd.Connection.Open()
+            St6000WriteToDBF = True
             For i = 0 To 129
                 Dim strValue As String
 
@@ -811,7 +815,8 @@ Public Class form1
                     End Select
                 Catch ex As Exception
                     ' An error is caught per record, so one bad record does not stop the rest of
-                    ' the batch.
+                    ' the batch; the batch is then not reported as stored.
+                    St6000WriteToDBF = False
                     MsgBox("新增點名資料室發生錯誤 : 無法新增資料 意外訊息 ： " & ex.Message)
                 End Try
 
@@ -820,7 +825,7 @@ Public Class form1
             MsgBox(ex.Message)
         Finally
             If isSecWriteOk Then sw.Close()
-            If dbfsqlcmd.Connection.State = ConnectionState.Closed Then dbfsqlcmd.Connection.Close()
+            If dbfsqlcmd.Connection.State <> ConnectionState.Closed Then dbfsqlcmd.Connection.Close()
 
         End Try
 
@@ -948,7 +953,7 @@ Public Class form1
             MsgBox(ex.Message)
         Finally
             If isSecWriteOk Then sw.Close()
-            If dbfsqlcmd.Connection.State = ConnectionState.Closed Then dbfsqlcmd.Connection.Close()
+            If dbfsqlcmd.Connection.State <> ConnectionState.Closed Then dbfsqlcmd.Connection.Close()
 
         End Try
     End Sub
@@ -979,17 +984,17 @@ Public Class form1
                         For i = 3 To 6
                             CardID = CardID * 256 + ReadIn(i)
                             If (ReadIn(i) < &H10) Then
-                                indata = indata & Me.TextBox1.Text & 0 & Hex(ReadIn(i))
+                                indata = indata & 0 & Hex(ReadIn(i))
                             Else
-                                indata = indata & Me.TextBox1.Text & Hex(ReadIn(i))
+                                indata = indata & Hex(ReadIn(i))
                             End If
                         Next
                     ElseIf (ReadIn(1) = &H55 Or ReadIn(1) = &H56 Or ReadIn(1) = &H58 Or ReadIn(1) = &H59) Then
                         For i = 3 To 18
                             If (ReadIn(i) < &H10) Then
-                                indata = indata & Me.TextBox1.Text & 0 & Hex(ReadIn(i))
+                                indata = indata & 0 & Hex(ReadIn(i))
                             Else
-                                indata = indata & Me.TextBox1.Text & Hex(ReadIn(i))
+                                indata = indata & Hex(ReadIn(i))
                             End If
                         Next
                     End If
@@ -1007,8 +1012,7 @@ Public Class form1
 
         Finally
             ' This runs on success, CRC error and exception alike. It re-arms TimBlackYoYo so the
-            ' next poll is sent only after the previous reply has been handled. Until a reply
-            ' arrives, CanReadData stays False and no further poll is written.
+            ' next poll is sent only after the previous reply has been handled.
             Me.CanReadData = True
         End Try
     End Sub
@@ -1018,11 +1022,14 @@ Public Class form1
         Try
 
 
-            ' Only one poll is outstanding at a time. CanReadData is cleared here and set again
-            ' only in SPort_BlackYoYo_DataReceived.
+            ' Only one poll is outstanding at a time. CanReadData is cleared here and set again in
+            ' SPort_BlackYoYo_DataReceived, or at the next tick when no reply came: that poll is
+            ' taken as lost and the tick after polls again.
             If Me.CanReadData Then
                 Me.SPort_BlackYoYo.Write(Me.BlackYoYo_Send, 0, 7)
                 Me.CanReadData = False
+            Else
+                Me.CanReadData = True
             End If
         Catch ex As Exception
             Me.ThreadMessage("TimBlackYoYo_Tick: 呼叫（寫入）YoYo 感應機 失敗：" & vbCrLf & ex.Message)

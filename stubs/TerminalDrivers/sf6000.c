@@ -29,14 +29,14 @@ void ReadMachInfo(uint16_t no, HSF6000MachInfo *info)
     info->stUserCount = (uint16_t)cards_seen_count;
 }
 
-/* Hands out up to 130 records not handed out yet; a record with state 0 ends the bank. */
+/* Hands out up to 130 of the records the terminal holds, from the oldest, whether or not an
+ * earlier call handed them out; a record with state 0 ends the bank. */
 void ReadHistory(uint16_t no, HSF6000History *bank)
 {
     int slot = 0;
     if (!terminal_poll(FILE_NAME)) return;
     memset(bank, 0, 130 * sizeof *bank);
     for (int i = 0; i < held_count && slot < 130; i++) {
-        if (held[i].handed) continue;
         bank[slot].stCardNo = (uint32_t)strtoul(held[i].card, NULL, 10);
         snprintf(bank[slot].stDate, sizeof bank[slot].stDate, "%s", held[i].date);
         snprintf(bank[slot].stTime, sizeof bank[slot].stTime, "%s", held[i].time);
