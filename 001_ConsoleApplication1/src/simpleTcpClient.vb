@@ -45,6 +45,7 @@ Public Class simpleTcpClient
             tcpClient.Connect(ipAddress, port)
             ns = tcpClient.GetStream
         Catch ex As Exception
+            tcpClient.Close()
             RaiseEvent connectionStatus(tcpClientStat.unableToConnect)
             Exit Sub
         End Try
