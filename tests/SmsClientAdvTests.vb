@@ -37,6 +37,13 @@ Public Class SmsClientAdvTests
     End Sub
 
     <Fact>
+    Public Sub AGatewayThatDoesNotAnswerIsReportedWithNoCrash()
+        Dim p As Process = Programs.RunAnswering("SmsClientAdv.exe", "acc1 pw1 王小明 0912345678 20261216 0930 明天放假", _work, _work)
+        Assert.Equal(0, p.ExitCode)
+        Assert.Empty(Programs.ReadDbf(Path.Combine(_work, "..", "EduData", "smsSendLog.dbf")))
+    End Sub
+
+    <Fact>
     Public Sub AWrongPasswordIsLoggedAsNotSent()
         Using provider As New Provider("acc1" & vbTab & "pw1" & vbTab & "5")
             Dim row = Send("nope", "明天放假")

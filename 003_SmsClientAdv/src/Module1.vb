@@ -56,7 +56,12 @@ Module Module1
             _encode = Encoding.Unicode
 
             ' SendSMS 為主要的函數,responseFromServer 是接收程式執行後的傳回值
-            _result = SendSMS(Args.CommandLineArgs(0), Args.CommandLineArgs(1), Args.CommandLineArgs(2), Args.CommandLineArgs(3), Args.CommandLineArgs(4), Args.CommandLineArgs(5), Args.CommandLineArgs(6))
+            Try
+                _result = SendSMS(Args.CommandLineArgs(0), Args.CommandLineArgs(1), Args.CommandLineArgs(2), Args.CommandLineArgs(3), Args.CommandLineArgs(4), Args.CommandLineArgs(5), Args.CommandLineArgs(6))
+            Catch ex As Exception
+                MsgBox("無法傳送簡訊" & vbCrLf & ex.Message, MsgBoxStyle.Critical)
+                Exit Sub
+            End Try
 
             ' 將 結果 從原本的編碼 Unicode(記憶裡的編碼) 轉為
             ' 一般顯示的編碼(Unicode 的 Byte Array)

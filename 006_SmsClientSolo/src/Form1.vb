@@ -208,13 +208,14 @@ Public Class Form1
             End Try
 
             Dim willBeWrittenToDB As Int16 = retMsg.IndexOf(vbCrLf)
+            If willBeWrittenToDB < 1 Then willBeWrittenToDB = retMsg.Length + 1
             writedbfargs(0) = smsMsg1.mobileNo
             writedbfargs(1) = smsMsg1.recipient
             writedbfargs(2) = smsMsg1.smsMsg
             writedbfargs(3) = functions.zeroPaddedDate()
             writedbfargs(4) = functions.zeropaddedTime()
-            ' Requires retMsg to contain vbCrLf at index 1 or later. It keeps the text before the
-            ' break minus its last character, so "OK!" & vbCrLf gives "OK".
+            ' With vbCrLf at index 1 or later it keeps the text before the break minus its last
+            ' character, so "OK!" & vbCrLf gives "OK"; a reply without one is kept whole.
             writedbfargs(5) = retMsg.Substring(0, willBeWrittenToDB - 1)
             ' A result counts as sent only when the trimmed reply contains 成功.
             writedbfargs(6) = IIf(CStr(writedbfargs(5)).Contains("成功"), "1", "0")
