@@ -184,7 +184,6 @@ Public Class Form1
         Dim writedbfargs(7) As Object
         ' The eight slots follow the delegate parameter order. Slot 7 becomes the log write's
         ' result, "1" only when the row reached sms.mdb.
-        writedbfargs(7) = "1"
 
         ' The one item is enqueued before Start, so the loop sees it. The thread ends once the
         ' queue is empty.
