@@ -52,8 +52,8 @@ Partial Public Class Frm_InsertUserToIFace302
             If myfilter.Length > 3 Then
                 ' Substring(3) drops the first "Or ". For example, "Or StuID = 'A1' Or StuID =
                 ' 'B2' " becomes "StuID = 'A1' Or StuID = 'B2' ".
-                Me.BSStudentRight.Filter = "(" & myfilter.ToString.Substring(3) & ")" & " And (Flags = True)"
-                Me.BSStudentLeft.Filter = "(" & myfilter.ToString.Substring(3) & ")" & " And (Flags IS Null Or Flags = False)"
+                Me.BSStudentRight.Filter = "(" & myfilter.Substring(3) & ")" & " And (Flags = True)"
+                Me.BSStudentLeft.Filter = "(" & myfilter.Substring(3) & ")" & " And (Flags IS Null Or Flags = False)"
 
                 BtnStuNotSetToMach.Tag = "1"
                 BtnStuNotSetToMach.Text = "移除過濾"
@@ -136,7 +136,7 @@ Partial Public Class Frm_InsertUserToIFace302
 
     End Sub
 
-    Private Sub BtnStuManipulateCardNo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnEmpManipulateCardNo.Click
+    Private Sub BtnEmpManipulateCardNo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnEmpManipulateCardNo.Click
         If IsConnected = False Then
             MsgBox("未連接")
             Return
@@ -217,7 +217,7 @@ Partial Public Class Frm_InsertUserToIFace302
 
         If EmployeeDataRetrieved = False Then
             Try
-                btnGetEmpData_Click(sender, e)
+                BtnRetrieveEmp_Click(sender, e)
             Catch ex As Exception
                 MsgBox(ex.Message)
             End Try
@@ -254,31 +254,31 @@ Partial Public Class Frm_InsertUserToIFace302
         End If
 
         ' Remove trailing spaces and NULL padding in machine user names ;  -----
-        Dim blnUsernameHasSpace As Boolean = False
+        Dim blnUsernameHasNull As Boolean = False
 
         If ChkRemoveBlank.Checked Then
 
-            For Each machuser As DataRow In DirectCast(mydt, DataTable).Rows
-                Dim orbit As Integer
-                blnUsernameHasSpace = False
+            For Each machuser As DataRow In mydt.Rows
+                Dim pos As Integer
+                blnUsernameHasNull = False
 
                 PreviousValue = machuser.Item("Username").ToString
 
-                For orbit = 0 To PreviousValue.Length - 1
+                For pos = 0 To PreviousValue.Length - 1
 
                     ' The name is cut at the first NUL character. A name with no NUL is trimmed
                     ' instead, so "Amy" followed by two NULs and "Amy  " both become "Amy".
-                    If AscW(PreviousValue.Substring(orbit, 1)) = 0 Then ' charcode = NULL
+                    If AscW(PreviousValue.Substring(pos, 1)) = 0 Then ' charcode = NULL
 
-                        machuser("UserName") = PreviousValue.ToString.Substring(0, orbit)
-                        blnUsernameHasSpace = True
+                        machuser("UserName") = PreviousValue.Substring(0, pos)
+                        blnUsernameHasNull = True
                         Exit For
                     End If
 
                 Next
 
-                If Not blnUsernameHasSpace Then
-                    machuser("UserName") = PreviousValue.ToString.Trim
+                If Not blnUsernameHasNull Then
+                    machuser("UserName") = PreviousValue.Trim
                 End If
 
             Next
@@ -293,7 +293,7 @@ Partial Public Class Frm_InsertUserToIFace302
 
         PreviousValue = ""
 
-        For Each machuser As DataRow In DirectCast(SortedDt, DataTable).Rows
+        For Each machuser As DataRow In SortedDt.Rows
 
             ' Machine names are compared after trimming. The student and employee loops below
             ' compare names as stored.
@@ -302,7 +302,7 @@ Partial Public Class Frm_InsertUserToIFace302
                 myRow("UserID") = machuser("UserID").ToString
                 myRow("UserName") = machuser("UserName").ToString
                 ' The UserType codes 0, 1 and 2 follow the order of Enum_StuEmp.
-                myRow("UserType") = CByte(2) ' machine
+                myRow("UserType") = CByte(Enum_StuEmp.Machine)
                 Me.DataSet1.Tables("DupNames").Rows.Add(myRow)
             Else
                 PreviousValue = machuser.Item("UserName").ToString.Trim
@@ -319,13 +319,13 @@ Partial Public Class Frm_InsertUserToIFace302
 
         SortedDt = New DataView(Me.DataSet1.Tables("Student"), "", "Name1", DataViewRowState.CurrentRows).ToTable
 
-        For Each student As DataRow In DirectCast(SortedDt, DataTable).Rows
+        For Each student As DataRow In SortedDt.Rows
 
             If student.Item("Name1").ToString = PreviousValue Then
                 myRow = Me.DataSet1.Tables("DupNames").NewRow
                 myRow("UserID") = student("StuID").ToString
                 myRow("UserName") = student("Name1").ToString
-                myRow("UserType") = CByte(0) '  student
+                myRow("UserType") = CByte(Enum_StuEmp.student)
                 Me.DataSet1.Tables("DupNames").Rows.Add(myRow)
                 student("Flags") = True
 
@@ -341,7 +341,7 @@ Partial Public Class Frm_InsertUserToIFace302
                 myRow = Me.DataSet1.Tables("DupNames").NewRow
                 myRow("UserID") = DpRow("EmpID").ToString
                 myRow("UserName") = DpRow("Name1").ToString
-                myRow("UserType") = CByte(1) '  employee
+                myRow("UserType") = CByte(Enum_StuEmp.employee)
                 Me.DataSet1.Tables("DupNames").Rows.Add(myRow)
                 DpRow("Flags") = True
 
@@ -359,18 +359,18 @@ Partial Public Class Frm_InsertUserToIFace302
 
         SortedDt = New DataView(Me.DataSet1.Tables("Employee"), "", "Name1", DataViewRowState.CurrentRows).ToTable
 
-        For Each student As DataRow In DirectCast(SortedDt, DataTable).Rows
+        For Each emp As DataRow In SortedDt.Rows
 
-            If student.Item("Name1").ToString = PreviousValue Then
+            If emp.Item("Name1").ToString = PreviousValue Then
                 myRow = Me.DataSet1.Tables("DupNames").NewRow
-                myRow("UserID") = student("EmpID").ToString
-                myRow("UserName") = student("Name1").ToString
-                myRow("UserType") = CByte(1) '  employee
+                myRow("UserID") = emp("EmpID").ToString
+                myRow("UserName") = emp("Name1").ToString
+                myRow("UserType") = CByte(Enum_StuEmp.employee)
                 Me.DataSet1.Tables("DupNames").Rows.Add(myRow)
-                student("Flags") = True
+                emp("Flags") = True
 
             Else
-                PreviousValue = student.Item("Name1").ToString
+                PreviousValue = emp.Item("Name1").ToString
             End If
 
         Next
@@ -421,7 +421,7 @@ Partial Public Class Frm_InsertUserToIFace302
 
     End Sub
 
-    Private Sub RadioButton9_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadEmpCmpAll.CheckedChanged
+    Private Sub RadEmpCmpAll_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadEmpCmpAll.CheckedChanged
 
     End Sub
 
@@ -429,7 +429,7 @@ Partial Public Class Frm_InsertUserToIFace302
     ''' The parent's Tag ("STU" or "EMP") picks the binding source, and the button's Tag ("ALL", "T"
     ''' or "F") picks the filter.
     ''' </summary>
-    Private Sub RadEmpCmpAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadEmpCmpFalse.Click, RadEmpCmpTrue.Click, RadEmpCmpAll.Click, RadStuCmpFalse.Click, RadStuCmpTrue.Click, RadStuCmpAll.Click
+    Private Sub RadCmp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadEmpCmpFalse.Click, RadEmpCmpTrue.Click, RadEmpCmpAll.Click, RadStuCmpFalse.Click, RadStuCmpTrue.Click, RadStuCmpAll.Click
 
         Dim stuemp As String
 

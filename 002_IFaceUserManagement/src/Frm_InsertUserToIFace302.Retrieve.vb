@@ -211,7 +211,7 @@ Partial Public Class Frm_InsertUserToIFace302
     End Sub
 
 
-    Private Sub btnGetEmpData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnRetrieveEmp.Click
+    Private Sub BtnRetrieveEmp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnRetrieveEmp.Click
         Dim aRow As DataRow = Nothing
         DataSet1.Tables("Employee").Clear()
         Frm_Message.MyMessageBox("員工資料讀取中 。。。。", "", 0)
@@ -278,7 +278,7 @@ Partial Public Class Frm_InsertUserToIFace302
 
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnEmpSelectAll.Click
+    Private Sub BtnEmpSelectAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnEmpSelectAll.Click
 
         Dim drv As DataRowView
 

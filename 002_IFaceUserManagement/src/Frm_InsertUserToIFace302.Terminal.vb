@@ -7,7 +7,7 @@ Partial Public Class Frm_InsertUserToIFace302
 
     Private Sub BtnEmpInsToMach_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnEmpInsToMach.Click
         Dim strctUsers As IFace302.Struct_Iface302Users
-        Dim frmt As Nullable(Of IFace302.Struct_IFace302FaceTmp) = Nothing
+        Dim faceTmp As Nullable(Of IFace302.Struct_IFace302FaceTmp) = Nothing
         If IsConnected = False Then MsgBox("未連接", MsgBoxStyle.OkOnly) : Exit Sub
         ' The machine number must be numeric and greater than 0 before any terminal call is made.
         If Not (IsNumeric(TxtMachNo.Text) AndAlso TxtMachNo.Text > 0) Then MsgBox("機號必須是大於 0 的整數", MsgBoxStyle.OkOnly) : Exit Sub
@@ -19,31 +19,31 @@ Partial Public Class Frm_InsertUserToIFace302
             zKinst.DisAbleIFace302(TxtMachNo.Text)
 
             Try
-                Dim rRw As DataRowView
-                For Each rRw In BSEmpRight
+                Dim drv As DataRowView
+                For Each drv In BSEmpRight
                     ' A row with an empty EmpID is reported and skipped; the rest of the batch
                     ' goes on.
-                    If rRw.Item("EmpID").length <= 0 Then MsgBox("學生編號不能為空白 (" & rRw("Name1") & ")") : Continue For
-                    Frm_Message.MyMessageBox("員工（" & rRw("Name1") & "）資料讀取中。。。", "", 0)
+                    If drv.Item("EmpID").length <= 0 Then MsgBox("學生編號不能為空白 (" & drv("Name1") & ")") : Continue For
+                    Frm_Message.MyMessageBox("員工（" & drv("Name1") & "）資料讀取中。。。", "", 0)
                     Application.DoEvents()
 
                     ' The structure is reset for each row so no field is carried over from the
                     ' previous employee.
                     strctUsers = Nothing
-                    strctUsers.UserID = rRw.Item("MachID").ToString
-                    strctUsers.UserName = rRw.Item("Name1").ToString
+                    strctUsers.UserID = drv.Item("MachID").ToString
+                    strctUsers.UserName = drv.Item("Name1").ToString
                     strctUsers.Privilege = 0
                     strctUsers.isEnabled = True
-                    strctUsers.CardNumber = rRw.Item("CardNumber").ToString
+                    strctUsers.CardNumber = drv.Item("CardNumber").ToString
 
 
                     ' A failed insert only shows the error code and the loop goes on; the database
                     ' is written only for rows the terminal accepted.
-                    If zKinst.Iface302InsertUser(CType(TxtMachNo.Text, Int16), strctUsers, frmt, Nothing, True, False) = False Then
+                    If zKinst.Iface302InsertUser(CType(TxtMachNo.Text, Int16), strctUsers, faceTmp, Nothing, True, False) = False Then
                         MsgBox("可能新增失敗 ， 錯誤碼 = " & zKinst.LastErrorCode & ")", MsgBoxStyle.Information)
                     Else
                         ' This writes the row's MachID into the employee record keyed by EmpID.
-                        UpdateCardNumberToDatabase(rRw.Row, Enum_StuEmp.employee)
+                        UpdateCardNumberToDatabase(drv.Row, Enum_StuEmp.employee)
                     End If
                 Next
 
@@ -65,7 +65,7 @@ Partial Public Class Frm_InsertUserToIFace302
         End Try
     End Sub
 
-    Private Sub DataGridView3_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DgvStuLeft.CellContentClick, DGVStuRight.CellContentClick, DGVEmpLeft.CellContentClick, DGVEmpRight.CellContentClick
+    Private Sub ChooseGrid_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DgvStuLeft.CellContentClick, DGVStuRight.CellContentClick, DGVEmpLeft.CellContentClick, DGVEmpRight.CellContentClick
         If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Exit Sub
         ' A click on the FLAGS checkbox commits the edit at once, so the tick reaches the data
         ' source without leaving the cell.
@@ -83,9 +83,9 @@ Partial Public Class Frm_InsertUserToIFace302
 
     Private Sub BtnIndvInsert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnIndvInsert.Click
         Dim strctUsers As IFace302.Struct_Iface302Users
-        Dim frmt As Nullable(Of IFace302.Struct_IFace302FaceTmp) = Nothing
+        Dim faceTmp As Nullable(Of IFace302.Struct_IFace302FaceTmp) = Nothing
         If IsConnected = False Then MsgBox("未連接", MsgBoxStyle.OkOnly) : Exit Sub
-        Dim Y As DialogResult
+        Dim answer As DialogResult
 
         Try
             ' Every Exit Sub below still passes through Finally, which re-enables the terminal.
@@ -97,13 +97,13 @@ Partial Public Class Frm_InsertUserToIFace302
             ' 32-bit value.
             If txtIndvCardnumber.Text > 2147483647 Then MsgBox("卡號號碼不能大於 2147483647") : Exit Sub
             If Me.chkIndvEnabled.Checked = False Then
-                Y = MsgBox("未啓動，您要啓動嗎？？？", MsgBoxStyle.Information + MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.OkCancel)
+                answer = MsgBox("未啓動，您要啓動嗎？？？", MsgBoxStyle.Information + MsgBoxStyle.YesNoCancel)
 
                 ' Yes enables the user, No inserts it disabled, and any other answer cancels the
                 ' insert.
-                If Y = Windows.Forms.DialogResult.Yes Then
+                If answer = Windows.Forms.DialogResult.Yes Then
                     chkIndvEnabled.Checked = True
-                ElseIf Y = Windows.Forms.DialogResult.No Then
+                ElseIf answer = Windows.Forms.DialogResult.No Then
                 Else
                     Exit Sub
                 End If
@@ -117,13 +117,13 @@ Partial Public Class Frm_InsertUserToIFace302
             strctUsers.Privilege = 0
             strctUsers.isEnabled = chkIndvEnabled.Checked
 
-            If zKinst.Iface302InsertUser(CType(TxtMachNo.Text, Int16), strctUsers, frmt, Nothing, True, True) = False Then
+            If zKinst.Iface302InsertUser(CType(TxtMachNo.Text, Int16), strctUsers, faceTmp, Nothing, True, True) = False Then
                 Throw New Exception("新增使用者失敗")
             End If
 
             ' The local user table is updated only after the terminal has accepted the user, then
             ' the grids are rebound.
-            zKinst.Insert_EditUserDT(strctUsers, frmt)
+            zKinst.Insert_EditUserDT(strctUsers, faceTmp)
 
             Set_BSUser_FingerTmp_DataSource()
 
@@ -216,14 +216,14 @@ Partial Public Class Frm_InsertUserToIFace302
     End Sub
 
 
-    Private Sub DGVEmpLeft_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles DgvStuLeft.DoubleClick, DGVEmpLeft.DoubleClick
-        Dim rRv As DataRowView
+    Private Sub LeftGrid_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles DgvStuLeft.DoubleClick, DGVEmpLeft.DoubleClick
+        Dim drv As DataRowView
         ' Each grid's Tag must hold its BindingSource; with no current row nothing is copied.
         If CType(sender.tag, BindingSource).Current Is Nothing Then Exit Sub
-        rRv = CType(CType(sender.tag, BindingSource).Current, DataRowView)
-        txtIndvUserID.Text = rRv("MachID").ToString
-        txtIndvName.Text = rRv("Name1").ToString
-        txtIndvCardnumber.Text = rRv("CardNumber").ToString
+        drv = CType(CType(sender.tag, BindingSource).Current, DataRowView)
+        txtIndvUserID.Text = drv("MachID").ToString
+        txtIndvName.Text = drv("Name1").ToString
+        txtIndvCardnumber.Text = drv("CardNumber").ToString
         chkIndvEnabled.Checked = True
     End Sub
 
@@ -261,8 +261,7 @@ Partial Public Class Frm_InsertUserToIFace302
         ' is compared and shown in the same non-negative form that the user table holds.
         If IsNumeric(Cardnumber) AndAlso Cardnumber < 0 Then Cardnumber = zKinst.GetFourBytesLength + Cardnumber
 
-        Dim dtr
-        dtr = Nothing
+        Dim dtr As DataRow()
         ' The lookup runs on the in-memory user table, not on the terminal, with the card number
         ' quoted as text; an empty result means no terminal user holds this card yet.
         dtr = zKinst.GetUserInfoDatatable.Select("CardNumber = '" & Cardnumber & "'")
@@ -279,12 +278,10 @@ Partial Public Class Frm_InsertUserToIFace302
 
     End Sub
     Private Sub chkInsertCardNumber_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkInsertCardNumber.Click
-        IsSettingCar_Set = chkInsertCardNumber.Checked
+        IsSettingCard_Set = chkInsertCardNumber.Checked
     End Sub
 
-    Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtStudentSrch.TextChanged
-        Dim filter As String = ""
-
+    Private Sub TxtStudentSrch_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtStudentSrch.TextChanged
         If Me.TxtStudentSrch.Text.Trim.Length > 0 Then
             ' The text is matched against id, name and card number together; an empty or blank
             ' search removes the filter.
@@ -378,7 +375,7 @@ Partial Public Class Frm_InsertUserToIFace302
         End Try
     End Sub
 
-    Private Sub TextBox1_TextChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtUserInfo.TextChanged
+    Private Sub TxtUserInfo_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtUserInfo.TextChanged
         If Me.TxtUserInfo.Text.Trim.Length <= 0 Then Me.BSUserInfo.RemoveFilter() : Exit Sub
         BSUserInfo.Filter = "UserID Like '%" & TxtUserInfo.Text.Trim.Replace("'", "''") & "%' Or Username like '%" & TxtUserInfo.Text.Trim.Replace("'", "''") & "%' Or CardNumber like '%" & TxtUserInfo.Text.Trim.Replace("'", "''") & "%'"
     End Sub

@@ -1,5 +1,3 @@
-Imports IFaceUserManagement.clsDataTransfer
-Imports IFaceUserManagement.clsTransTouchPort
 Imports System.Data.OleDb
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class Frm_InsertUserToIFace302
@@ -24,7 +22,7 @@ Partial Public Class Frm_InsertUserToIFace302
     ''' These fields belong to each form instance, so every new opening of the form starts with the
     ''' flags False and no card number.
     ''' </summary>
-    Dim IsSettingCar_Set As Boolean = False
+    Dim IsSettingCard_Set As Boolean = False
     ''' <summary>
     ''' Starts as Nothing rather than an empty string, so calling a member such as Length on it
     ''' throws until a value is assigned.
