@@ -1,7 +1,7 @@
 Imports System.Web
 Public Class Form1
-    Private dd As d = AddressOf writetoGVD1 'Dedate object
-    Delegate Sub d(ByVal Mobile As String, _
+    Private WriteToGrid As deleWriteToGrid = AddressOf writetoGVD1 ' Delegate object
+    Delegate Sub deleWriteToGrid(ByVal Mobile As String, _
                    ByVal smsRecipient As String, _
                    ByVal advdate As String, _
                    ByVal advtime As String, _
@@ -130,10 +130,10 @@ Public Class Form1
             End If
 
 
-            ' The six array entries map in order to the parameters of d. BeginInvoke queues
-            ' writetoGVD1 on the UI thread, since this worker thread must not touch Form2's
+            ' The six array entries map in order to the parameters of deleWriteToGrid. BeginInvoke
+            ' queues writetoGVD1 on the UI thread, since this worker thread must not touch Form2's
             ' controls.
-            Me.BeginInvoke(dd, PropertyValues)
+            Me.BeginInvoke(WriteToGrid, PropertyValues)
             System.Threading.Thread.Sleep(1000)
         End While
 
@@ -181,7 +181,7 @@ Public Class Form1
             Form2.DataGridView1.Update()
             If (smsSucc = "0") Then
                 ' The balloon is shown for 10000 ms, and only for failed sends.
-                Form2.NotifyIcon1.ShowBalloonTip(CInt("10000"), _
+                Form2.NotifyIcon1.ShowBalloonTip(10000, _
                                                 "簡訊 發送結果", _
                                                 smsSendStat, _
                                                 ToolTipIcon.Info)

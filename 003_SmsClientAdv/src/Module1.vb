@@ -12,11 +12,8 @@ Module Module1
     Public Sub Main()
         Dim _Msg As String
         Dim _SendLogRes As String
-        Dim _CmdLnArgCt As Integer
         Dim _Len As Int16
         Dim _result As String
-        Dim _resultArr As Byte()
-        Dim _encode As Encoding
 
 
         'The following code can be used to check to see does the
@@ -32,7 +29,6 @@ Module Module1
         End Try
 
         DbfPath = Path.GetDirectoryName(Directory.GetCurrentDirectory)
-        _CmdLnArgCt = Nothing
 
         Dim Args As New Microsoft.VisualBasic.ApplicationServices.ConsoleApplicationBase
 
@@ -52,9 +48,6 @@ Module Module1
             MsgBox(_Msg)
         Else
 
-            ' 設定編碼為 Unicode
-            _encode = Encoding.Unicode
-
             ' SendSMS 為主要的函數,responseFromServer 是接收程式執行後的傳回值
             Try
                 _result = SendSMS(Args.CommandLineArgs(0), Args.CommandLineArgs(1), Args.CommandLineArgs(2), Args.CommandLineArgs(3), Args.CommandLineArgs(4), Args.CommandLineArgs(5), Args.CommandLineArgs(6))
@@ -63,17 +56,14 @@ Module Module1
                 Exit Sub
             End Try
 
-            ' 將 結果 從原本的編碼 Unicode(記憶裡的編碼) 轉為
-            ' 一般顯示的編碼(Unicode 的 Byte Array)
-            _resultArr = _encode.GetBytes(_result)
-            MsgBox(_encode.GetString(_resultArr))
+            MsgBox(_result)
 
 
             _Len = _result.IndexOf(Chr(13) & Chr(10))
             If _Len < 0 Then _Len = _result.Length
             _SendLogRes = writeToSmsSendLog(Args.CommandLineArgs(3), Args.CommandLineArgs(2), Args.CommandLineArgs(6), _result.Substring(0, _Len), IIf(_result.Contains("發送成功"), "1", "0"))
             If _SendLogRes <> dbLogMsg.Successful.ToString Then
-                Console.WriteLine("寫入簡訊登入檔失敗 : " & _SendLogRes.ToString, MsgBoxStyle.Critical)
+                Console.WriteLine("寫入簡訊登入檔失敗 : " & _SendLogRes, MsgBoxStyle.Critical)
             End If
         End If
 
@@ -132,7 +122,7 @@ Module Module1
         Dim _oleDbDrSend As OleDbDataReader
         Dim _logKey As String
         Dim _smsDate As String = functions.zeroPaddedDate()
-        Dim _smsTime As String = CInt(Hour(Now)).ToString.PadLeft(2, "0") & ":" & CInt(Minute(Now)).ToString.PadLeft(2, "0") & ":" & CInt(Second(Now)).ToString.PadLeft(2, "0")
+        Dim _smsTime As String = Hour(Now).ToString.PadLeft(2, "0") & ":" & Minute(Now).ToString.PadLeft(2, "0") & ":" & Second(Now).ToString.PadLeft(2, "0")
         Dim _Msg As String
 
 
