@@ -54,8 +54,7 @@ Public Class form1
         ' otherwise the session end or Application.Exit would hang on the dialog.
         If e.CloseReason = CloseReason.WindowsShutDown Or RestartApplication Then Return
 
-        Dim _str As String = ""
-        _str = InputBox("請輸入關閉密碼", "關閉感應程式確認")
+        Dim _str As String = InputBox("請輸入關閉密碼", "關閉感應程式確認")
 
 
         Dim t As String
@@ -98,7 +97,6 @@ Public Class form1
 
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim setText As New SetTextCallback(AddressOf Me.writeToTextBox1)
         Panel8.Visible = False
         PInfo = New System.Diagnostics.ProcessStartInfo
         PInfo.FileName = "C:\VD20\Education05\VD30\Vd30.exe"
@@ -327,8 +325,7 @@ Public Class form1
             Thread.Sleep(250)          '讀取為包它資料前加上此一延遲．能確保一定讀到完整資料
 
             '將讀到的資料顯示在TextBox1
-            Dim indata As String = ""
-            indata = SerialPort1.ReadExisting()
+            Dim indata As String = SerialPort1.ReadExisting()
             ' Readers end each card number with CR and/or LF. RemoveEmptyEntries drops the empty
             ' pieces between them, so each element is one swipe.
             Dim sents() As String = indata.Split(seperator, StringSplitOptions.RemoveEmptyEntries)
@@ -629,7 +626,7 @@ Public Class form1
         Me.TimerCancelRestart.Enabled = False
     End Sub
 
-    Private Sub txtCom_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtCom.Click
+    Private Sub txtCom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtCom.Click
         Dim obj As String
         Me.txtCom.Items.Clear()
         For Each obj In My.Computer.Ports.SerialPortNames
@@ -970,8 +967,6 @@ Public Class form1
             Me.SPort_BlackYoYo.Read(ReadIn, 0, ReadIn.Length)
             If ModuBlack_YOYO.ReadInData_CRC_Check(ReadIn) Then
 
-                Dim CardID As Double
-                indata = ""
                 ' A value of 0 or 1 in byte 3 carries no card, so indata stays empty and nothing
                 ' is recorded. Each later byte becomes two hex digits, e.g. 5 gives "05" and 0xA1
                 ' gives "A1".
@@ -980,9 +975,7 @@ Public Class form1
                     ' to 6 (8 hex digits). 0x55, 0x56, 0x58 or 0x59 uses bytes 3 to 18 (32 hex
                     ' digits).
                     If (ReadIn(1) = &H52 Or ReadIn(1) = &H53) Then
-                        CardID = 0
                         For i = 3 To 6
-                            CardID = CardID * 256 + ReadIn(i)
                             If (ReadIn(i) < &H10) Then
                                 indata = indata & 0 & Hex(ReadIn(i))
                             Else
