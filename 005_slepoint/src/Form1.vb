@@ -98,7 +98,6 @@ Public Class Form1
             ' the separate connection sqlcn.
             sqldr1 = sqlcmd1.ExecuteReader
             If sqldr1.HasRows Then
-                Dim kkj As Integer = 0
                 sqldr1.Read()
                 Dim tempaccount As String = ""
                 Dim temppw As String = ""
