@@ -1,10 +1,10 @@
 Public Class Form1
 
-    Public Delegate Sub d(ByVal Mobile As String, ByVal smsRecipient As String, ByVal smsMsg As String, ByVal sDate As String, ByVal sTime As String, ByVal smsSendStat As String, ByVal IsSendSucc As String, ByVal IsWrittenToDB As String)
+    Public Delegate Sub deleWriteToGrid(ByVal Mobile As String, ByVal smsRecipient As String, ByVal smsMsg As String, ByVal sDate As String, ByVal sTime As String, ByVal smsSendStat As String, ByVal IsSendSucc As String, ByVal IsWrittenToDB As String)
     ''' <summary>
     ''' Called through BeginInvoke from SmsThreadProc, so its signature must match writetoGVD1.
     ''' </summary>
-    Private dd As New d(AddressOf writetoGVD1)
+    Private WriteToGrid As New deleWriteToGrid(AddressOf writetoGVD1)
 
     Public Delegate Function deleWriteToAccess(ByVal Mobile As String, ByVal smsRecipient As String, ByVal smsMsg As String, ByVal sDate As String, ByVal sTime As String, ByVal smsSendStat As String, ByVal IsSendSucc As String, ByVal IsWrittenToDB As String) As String
     Dim WriteToAccess As New deleWriteToAccess(AddressOf writeToSmsSendLog)
@@ -206,8 +206,8 @@ Public Class Form1
                 Continue Do
             End Try
 
-            Dim willBeWrittenToDB As Int16 = retMsg.IndexOf(vbCrLf)
-            If willBeWrittenToDB < 1 Then willBeWrittenToDB = retMsg.Length + 1
+            Dim crPos As Int16 = retMsg.IndexOf(vbCrLf)
+            If crPos < 1 Then crPos = retMsg.Length + 1
             writedbfargs(0) = smsMsg1.mobileNo
             writedbfargs(1) = smsMsg1.recipient
             writedbfargs(2) = smsMsg1.smsMsg
@@ -215,14 +215,14 @@ Public Class Form1
             writedbfargs(4) = functions.zeropaddedTime()
             ' With vbCrLf at index 1 or later it keeps the text before the break minus its last
             ' character, so "OK!" & vbCrLf gives "OK"; a reply without one is kept whole.
-            writedbfargs(5) = retMsg.Substring(0, willBeWrittenToDB - 1)
+            writedbfargs(5) = retMsg.Substring(0, crPos - 1)
             ' A result counts as sent only when the trimmed reply contains 成功.
             writedbfargs(6) = IIf(CStr(writedbfargs(5)).Contains("成功"), "1", "0")
 
             ' Both calls run on the UI thread, because the log and grid touch Form2 controls.
             ' Slots 0 to 7 become the eight string arguments in order.
             writedbfargs(7) = Me.Invoke(WriteToAccess, writedbfargs)
-            Me.BeginInvoke(dd, writedbfargs)
+            Me.BeginInvoke(WriteToGrid, writedbfargs)
             Threading.Thread.Sleep(1000)
 
         Loop
@@ -286,9 +286,8 @@ Public Class Form1
                 traceFile = New IO.StreamWriter("TraceLog.Txt", True)
             Catch exc As Exception
                 Form2.NotifyIcon1.ShowBalloonTip(10000, "寫入資料庫時發生錯誤", ex.Message, ToolTipIcon.[Error])
-                ' The function returns a String, so 0 comes back as "0". "1" is returned only
-                ' after a successful insert.
-                Return 0
+                ' "1" is returned only after a successful insert.
+                Return "0"
             End Try
 
             Dim myTextListener As New TextWriterTraceListener(traceFile)
@@ -307,7 +306,7 @@ Public Class Form1
                 Trace.Flush()
             Catch exq As Exception
                 Form2.NotifyIcon1.ShowBalloonTip(10000, "寫入資料庫時發生錯誤", exq.Message, ToolTipIcon.[Error])
-                Return 0
+                Return "0"
             Finally
                 Trace.Listeners.Remove(myTextListener)
                 traceFile.Close()
@@ -345,7 +344,7 @@ Public Class Form1
                 traceFile = New IO.StreamWriter("TraceLog.Txt", True)
             Catch exc As Exception
                 Form2.NotifyIcon1.ShowBalloonTip(10000, "寫入資料庫時發生錯誤", ex.Message, ToolTipIcon.[Error])
-                Return 0
+                Return "0"
             End Try
 
             Dim myTextListener As New TextWriterTraceListener(traceFile)
@@ -376,7 +375,7 @@ Public Class Form1
         Finally
             ' This runs even after the Return inside Try, so the connection is closed on every
             ' path.
-            If (Accesssqlcmd.Connection.State <> ConnectionState.Closed) = True Then
+            If Accesssqlcmd.Connection.State <> ConnectionState.Closed Then
                 Accesssqlcmd.Connection.Close()
             End If
         End Try

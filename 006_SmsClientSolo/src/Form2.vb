@@ -8,7 +8,6 @@ Public Class Form2
 
         Dim newFolder As String
         Do While True
-            newFolder = Nothing
             ' The Cancel button returns an empty string; it, CANCEL or 取消 leaves the loop.
             newFolder = InputBox("請您輸入新路徑 (Cancel = '取消')" & vbCrLf & vbCrLf & "eg: C: Or \\ServerName Or \\192.168.0.1", , My.Settings.AccessDBRoot.Trim)
             If newFolder.Trim = "" OrElse newFolder.Trim.ToUpper = "CANCEL" OrElse newFolder.Trim = "取消" Then Exit Do
