@@ -1,6 +1,5 @@
 Imports System.Net
 Imports System.IO
-Imports System.Text
 Imports System.Web
 Imports System.Data.OleDb
 
