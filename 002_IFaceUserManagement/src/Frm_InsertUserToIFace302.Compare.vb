@@ -335,8 +335,9 @@ Partial Public Class Frm_InsertUserToIFace302
 
             ' Every student row whose name is also an employee's name adds the first such employee
             ' with type 1. Two students with that name add the same employee twice.
-            If Me.DataSet1.Tables("Employee").Select("Name1 = '" & student("Name1").ToString.Trim.Replace("'", "''") & "'").Count > 0 Then
-                DpRow = Me.DataSet1.Tables("Employee").Select("Name1 = '" & student("Name1").ToString.Trim.Replace("'", "''") & "'")(0)
+            Dim empFilter As String = "Name1 = '" & student("Name1").ToString.Trim.Replace("'", "''") & "'"
+            If Me.DataSet1.Tables("Employee").Select(empFilter).Count > 0 Then
+                DpRow = Me.DataSet1.Tables("Employee").Select(empFilter)(0)
 
                 myRow = Me.DataSet1.Tables("DupNames").NewRow
                 myRow("UserID") = DpRow("EmpID").ToString
@@ -387,14 +388,15 @@ Partial Public Class Frm_InsertUserToIFace302
 
             ' DupNames holds names of every type, so a name repeated on the machine, among
             ' students, or shared with an employee blocks matching.
-            If Me.DataSet1.Tables("DupNames").Select("UserName = '" & student.Item("Name1").ToString.Replace("'", "''") & "'").Count > 0 Then
+            Dim nameFilter As String = "UserName = '" & student.Item("Name1").ToString.Replace("'", "''") & "'"
+            If Me.DataSet1.Tables("DupNames").Select(nameFilter).Count > 0 Then
                 Continue For
             End If
 
-            If mydt.Select("UserName = '" & student.Item("Name1").ToString.Replace("'", "''") & "'").Count > 0 Then
+            If mydt.Select(nameFilter).Count > 0 Then
                 ' The first machine user with this name supplies the MachID. Matching is exact, so
                 ' the cleaned names from the blank-removal step matter here.
-                student("MachID") = mydt.Select("UserName = '" & student.Item("Name1").ToString.Replace("'", "''") & "'")(0)("UserID")
+                student("MachID") = mydt.Select(nameFilter)(0)("UserID")
                 student("Flags") = True
 
             End If
@@ -409,12 +411,13 @@ Partial Public Class Frm_InsertUserToIFace302
             ' matched by a name not in DupNames.
             emp("Flags") = False
 
-            If Me.DataSet1.Tables("DupNames").Select("UserName = '" & emp.Item("Name1").ToString.Replace("'", "''") & "'").Count > 0 Then
+            Dim nameFilter As String = "UserName = '" & emp.Item("Name1").ToString.Replace("'", "''") & "'"
+            If Me.DataSet1.Tables("DupNames").Select(nameFilter).Count > 0 Then
                 Continue For
             End If
 
-            If mydt.Select("UserName = '" & emp.Item("Name1").ToString.Replace("'", "''") & "'").Count > 0 Then
-                emp("MachID") = mydt.Select("UserName = '" & emp.Item("Name1").ToString.Replace("'", "''") & "'")(0)("UserID")
+            If mydt.Select(nameFilter).Count > 0 Then
+                emp("MachID") = mydt.Select(nameFilter)(0)("UserID")
                 emp("Flags") = True
             End If
         Next

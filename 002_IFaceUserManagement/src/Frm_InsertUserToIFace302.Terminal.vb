@@ -285,7 +285,8 @@ Partial Public Class Frm_InsertUserToIFace302
         If Me.TxtStudentSrch.Text.Trim.Length > 0 Then
             ' The text is matched against id, name and card number together; an empty or blank
             ' search removes the filter.
-            BSStudentLeft.Filter = "StuId like '%" & Me.TxtStudentSrch.Text.Replace("'", "''") & "%' Or Name1 like '%" & Me.TxtStudentSrch.Text.Replace("'", "''") & "%' or CardNumber Like '%" & TxtStudentSrch.Text.Replace("'", "''") & "%'"
+            Dim srch As String = Me.TxtStudentSrch.Text.Replace("'", "''")
+            BSStudentLeft.Filter = "StuId like '%" & srch & "%' Or Name1 like '%" & srch & "%' or CardNumber Like '%" & srch & "%'"
         Else
             Me.BSStudentLeft.RemoveFilter()
         End If
@@ -294,7 +295,8 @@ Partial Public Class Frm_InsertUserToIFace302
 
     Private Sub TxtEmpSrch_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtEmpSrch.TextChanged
         If Me.TxtEmpSrch.Text.Trim.Length > 0 Then
-            BsEmpLeft.Filter = "EmpId like '%" & Me.TxtEmpSrch.Text.Replace("'", "''") & "%' Or Name1 like '%" & Me.TxtEmpSrch.Text.Replace("'", "''") & "%' or CardNumber Like '%" & TxtEmpSrch.Text.Replace("'", "''") & "%'"
+            Dim srch As String = Me.TxtEmpSrch.Text.Replace("'", "''")
+            BsEmpLeft.Filter = "EmpId like '%" & srch & "%' Or Name1 like '%" & srch & "%' or CardNumber Like '%" & srch & "%'"
         Else
             Me.BsEmpLeft.RemoveFilter()
         End If
@@ -377,7 +379,8 @@ Partial Public Class Frm_InsertUserToIFace302
 
     Private Sub TxtUserInfo_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtUserInfo.TextChanged
         If Me.TxtUserInfo.Text.Trim.Length <= 0 Then Me.BSUserInfo.RemoveFilter() : Exit Sub
-        BSUserInfo.Filter = "UserID Like '%" & TxtUserInfo.Text.Trim.Replace("'", "''") & "%' Or Username like '%" & TxtUserInfo.Text.Trim.Replace("'", "''") & "%' Or CardNumber like '%" & TxtUserInfo.Text.Trim.Replace("'", "''") & "%'"
+        Dim srch As String = TxtUserInfo.Text.Trim.Replace("'", "''")
+        BSUserInfo.Filter = "UserID Like '%" & srch & "%' Or Username like '%" & srch & "%' Or CardNumber like '%" & srch & "%'"
     End Sub
 
     Private Sub DGVUserInfo_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DGVUserInfo.CellContentClick
