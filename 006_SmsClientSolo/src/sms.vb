@@ -39,7 +39,7 @@ Friend Module Module1
 
 
         'Send parameters
-        Dim response As WebResponse
+        Dim response As WebResponse = Nothing
         Try
             Dim request As HttpWebRequest
             Dim receiveStream As Stream
